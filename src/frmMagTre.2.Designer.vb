@@ -1,0 +1,52 @@
+Partial Class frmMagTre
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents T0 As System.Windows.Forms.TextBox
+    Public WithEvents _lbl_0 As System.Windows.Forms.Label
+    Public WithEvents lb0 As System.Windows.Forms.Label
+    Public WithEvents T3 As System.Windows.Forms.TextBox
+    Public WithEvents T4 As System.Windows.Forms.TextBox
+    Public WithEvents T5 As System.Windows.Forms.TextBox
+    Public WithEvents T6 As System.Windows.Forms.TextBox
+    Public WithEvents T2 As System.Windows.Forms.TextBox
+    Public WithEvents T1 As System.Windows.Forms.TextBox
+    Public WithEvents _lbl_2 As System.Windows.Forms.Label
+    Public WithEvents _lbl_3 As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents lb4 As System.Windows.Forms.Label
+    Public WithEvents lb2 As System.Windows.Forms.Label
+    Public WithEvents _lbl_5 As System.Windows.Forms.Label
+    Public WithEvents Line1 As System.Windows.Forms.Label
+    Public WithEvents T7 As System.Windows.Forms.TextBox
+    Public WithEvents T8 As System.Windows.Forms.TextBox
+    Public WithEvents T9 As System.Windows.Forms.TextBox
+    Public WithEvents _lbl_4 As System.Windows.Forms.Label
+    Public WithEvents lb1 As System.Windows.Forms.Label
+    Public WithEvents _lbl_10 As System.Windows.Forms.Label
+    Public WithEvents _lbl_11 As System.Windows.Forms.Label
+    Public WithEvents T10 As System.Windows.Forms.TextBox
+    Public WithEvents T11 As System.Windows.Forms.TextBox
+    Public WithEvents _lbl_12 As System.Windows.Forms.Label
+    Public WithEvents T13 As System.Windows.Forms.TextBox
+    Public WithEvents T14 As System.Windows.Forms.TextBox
+    Public WithEvents T15 As System.Windows.Forms.TextBox
+    Public WithEvents T12 As System.Windows.Forms.TextBox
+    Public WithEvents lb11 As System.Windows.Forms.Label
+    Public WithEvents LabelRK As System.Windows.Forms.Label
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents lb9 As System.Windows.Forms.Label
+    Public WithEvents lb10 As System.Windows.Forms.Label
+    Public WithEvents lb7 As System.Windows.Forms.Label
+    Public WithEvents lb8 As System.Windows.Forms.Label
+    Public WithEvents lb15 As System.Windows.Forms.Label
+    Public WithEvents lb3 As System.Windows.Forms.Label
+    Public WithEvents _lbl_6 As System.Windows.Forms.Label
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Zaglavlje As System.Windows.Forms.Label
+End Class
