@@ -362,6 +362,22 @@ Module Mobule1
 
     End Sub
     ''' <summary>
+    ''' CitajTabelu for SQL whose values are passed as ? parameters, in order.
+    ''' </summary>
+    Public Sub CitajTabeluP(ByVal MyTable As DataTable, ByVal strSql As String, ByVal ParamArray Vrednosti() As Object)
+        myAdapter = New OleDbDataAdapter(strSql, cnADONet1)
+        For Each v In Vrednosti
+            myAdapter.SelectCommand.Parameters.AddWithValue("?", v)
+        Next
+        oleCB = New OleDbCommandBuilder(myAdapter)
+        MyTable.Clear()
+        myAdapter.Fill(MyTable)
+        BrojRedovaW = MyTable.Rows.Count
+        If BrojRedovaW > 0 Then
+            RedW = MyTable.Rows(0)
+        End If
+    End Sub
+    ''' <summary>
     ''' Same as CitajTabelu but with its own adapter, count and row. FizickiUpis writes through
     ''' myAdapter1, so its table must come from here.
     ''' </summary>
@@ -865,7 +881,7 @@ Module Mobule1
     Public Sub danmesgod(ByRef datum As String, ByRef dd As String, ByRef mm As String, ByRef gg As String)
 
         mm = Month(datum)
-        dd = Day(datum)
+        dd = DateAndTime.Day(datum)
         gg = Mid(Year(datum), 3, 2)
 
     End Sub

@@ -488,11 +488,11 @@ Public Class frmPrijava
         strDIR = reader.ReadLine
         Me.TSPut.Text = strDIR
         pext = ".mdb"
-        ptablename = "\Magacinsko"
+        ptablename = IO.Path.DirectorySeparatorChar & "Magacinsko"
 
         dirs = System.IO.Directory.GetFileSystemEntries(strDIR)
 
-        ipos = strDIR.LastIndexOf("\")
+        ipos = strDIR.LastIndexOf(IO.Path.DirectorySeparatorChar)
         putAtest1 = Mid(strDIR, 1, ipos) & "\Atest"
 
         Me.ListBox1.Items.Clear()
