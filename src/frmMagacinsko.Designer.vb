@@ -20,15 +20,120 @@ Partial Class frmMagacinsko
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.SifarniciToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.FirmeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ObjektiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ArtikliToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KomitentiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KontaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.VrsteDokumenataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.VrstePromenaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OdgovornoLiceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaSifarnikaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaFirmiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaObjekataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaArtikalaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaKomitenataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaKontaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaVrstaDokumenataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StampaVrstaPromenaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SifarniciToolStripMenuItem, Me.StampaSifarnikaToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1000, 24)
         Me.MenuStrip1.TabIndex = 0
+        '
+        'SifarniciToolStripMenuItem
+        '
+        Me.SifarniciToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FirmeToolStripMenuItem, Me.ObjektiToolStripMenuItem, Me.ArtikliToolStripMenuItem, Me.KomitentiToolStripMenuItem, Me.KontaToolStripMenuItem, Me.VrsteDokumenataToolStripMenuItem, Me.VrstePromenaToolStripMenuItem, Me.OdgovornoLiceToolStripMenuItem})
+        Me.SifarniciToolStripMenuItem.Name = "SifarniciToolStripMenuItem"
+        Me.SifarniciToolStripMenuItem.Text = "Sifarnici"
+        '
+        'FirmeToolStripMenuItem
+        '
+        Me.FirmeToolStripMenuItem.Name = "FirmeToolStripMenuItem"
+        Me.FirmeToolStripMenuItem.Text = "Firme"
+        '
+        'ObjektiToolStripMenuItem
+        '
+        Me.ObjektiToolStripMenuItem.Name = "ObjektiToolStripMenuItem"
+        Me.ObjektiToolStripMenuItem.Text = "Objekti / magacini"
+        '
+        'ArtikliToolStripMenuItem
+        '
+        Me.ArtikliToolStripMenuItem.Name = "ArtikliToolStripMenuItem"
+        Me.ArtikliToolStripMenuItem.Text = "Artikli"
+        '
+        'KomitentiToolStripMenuItem
+        '
+        Me.KomitentiToolStripMenuItem.Name = "KomitentiToolStripMenuItem"
+        Me.KomitentiToolStripMenuItem.Text = "Komitenti"
+        '
+        'KontaToolStripMenuItem
+        '
+        Me.KontaToolStripMenuItem.Name = "KontaToolStripMenuItem"
+        Me.KontaToolStripMenuItem.Text = "Konta"
+        '
+        'VrsteDokumenataToolStripMenuItem
+        '
+        Me.VrsteDokumenataToolStripMenuItem.Name = "VrsteDokumenataToolStripMenuItem"
+        Me.VrsteDokumenataToolStripMenuItem.Text = "Vrste dokumenata"
+        '
+        'VrstePromenaToolStripMenuItem
+        '
+        Me.VrstePromenaToolStripMenuItem.Name = "VrstePromenaToolStripMenuItem"
+        Me.VrstePromenaToolStripMenuItem.Text = "Vrste promena"
+        '
+        'OdgovornoLiceToolStripMenuItem
+        '
+        Me.OdgovornoLiceToolStripMenuItem.Name = "OdgovornoLiceToolStripMenuItem"
+        Me.OdgovornoLiceToolStripMenuItem.Text = "Odgovorno lice"
+        '
+        'StampaSifarnikaToolStripMenuItem
+        '
+        Me.StampaSifarnikaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StampaFirmiToolStripMenuItem, Me.StampaObjekataToolStripMenuItem, Me.StampaArtikalaToolStripMenuItem, Me.StampaKomitenataToolStripMenuItem, Me.StampaKontaToolStripMenuItem, Me.StampaVrstaDokumenataToolStripMenuItem, Me.StampaVrstaPromenaToolStripMenuItem})
+        Me.StampaSifarnikaToolStripMenuItem.Name = "StampaSifarnikaToolStripMenuItem"
+        Me.StampaSifarnikaToolStripMenuItem.Text = "Stampa sifarnika"
+        '
+        'StampaFirmiToolStripMenuItem
+        '
+        Me.StampaFirmiToolStripMenuItem.Name = "StampaFirmiToolStripMenuItem"
+        Me.StampaFirmiToolStripMenuItem.Text = "Firme"
+        '
+        'StampaObjekataToolStripMenuItem
+        '
+        Me.StampaObjekataToolStripMenuItem.Name = "StampaObjekataToolStripMenuItem"
+        Me.StampaObjekataToolStripMenuItem.Text = "Objekti / magacini"
+        '
+        'StampaArtikalaToolStripMenuItem
+        '
+        Me.StampaArtikalaToolStripMenuItem.Name = "StampaArtikalaToolStripMenuItem"
+        Me.StampaArtikalaToolStripMenuItem.Text = "Artikli"
+        '
+        'StampaKomitenataToolStripMenuItem
+        '
+        Me.StampaKomitenataToolStripMenuItem.Name = "StampaKomitenataToolStripMenuItem"
+        Me.StampaKomitenataToolStripMenuItem.Text = "Komitenti"
+        '
+        'StampaKontaToolStripMenuItem
+        '
+        Me.StampaKontaToolStripMenuItem.Name = "StampaKontaToolStripMenuItem"
+        Me.StampaKontaToolStripMenuItem.Text = "Konta"
+        '
+        'StampaVrstaDokumenataToolStripMenuItem
+        '
+        Me.StampaVrstaDokumenataToolStripMenuItem.Name = "StampaVrstaDokumenataToolStripMenuItem"
+        Me.StampaVrstaDokumenataToolStripMenuItem.Text = "Vrste dokumenata"
+        '
+        'StampaVrstaPromenaToolStripMenuItem
+        '
+        Me.StampaVrstaPromenaToolStripMenuItem.Name = "StampaVrstaPromenaToolStripMenuItem"
+        Me.StampaVrstaPromenaToolStripMenuItem.Text = "Vrste promena"
         '
         'frmMagacinsko
         '
@@ -46,4 +151,21 @@ Partial Class frmMagacinsko
 
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents SifarniciToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FirmeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ObjektiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ArtikliToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KomitentiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KontaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VrsteDokumenataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VrstePromenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OdgovornoLiceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaSifarnikaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaFirmiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaObjekataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaArtikalaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaKomitenataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaKontaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaVrstaDokumenataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StampaVrstaPromenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -5,4 +5,57 @@ Public Class frmMagacinsko
         If Prijava <> 1 Then Me.Close()
     End Sub
 
+    Private Sub FirmeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirmeToolStripMenuItem.Click
+        frmMatFirma.ShowDialog()
+    End Sub
+
+    Private Sub ObjektiToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ObjektiToolStripMenuItem.Click
+        frmMatRac.ShowDialog()
+    End Sub
+
+    Private Sub ArtikliToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ArtikliToolStripMenuItem.Click
+        frmMatArtikla.ShowDialog()
+    End Sub
+
+    Private Sub KomitentiToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KomitentiToolStripMenuItem.Click
+        frmMatKomitent.ShowDialog()
+    End Sub
+
+    Private Sub KontaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KontaToolStripMenuItem.Click
+        frmMatKonto.ShowDialog()
+    End Sub
+
+    Private Sub VrsteDokumenataToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VrsteDokumenataToolStripMenuItem.Click
+        frmMatVd.ShowDialog()
+    End Sub
+
+    Private Sub VrstePromenaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VrstePromenaToolStripMenuItem.Click
+        frmMatVp.ShowDialog()
+    End Sub
+
+    Private Sub OdgovornoLiceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OdgovornoLiceToolStripMenuItem.Click
+        frmMatOgovornoLice.ShowDialog()
+    End Sub
+
+    Private Sub StampaFirmiToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StampaFirmiToolStripMenuItem.Click
+        frmMatFirmaSif.ShowDialog()
+    End Sub
+
+    Private Sub StampaArtikalaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StampaArtikalaToolStripMenuItem.Click
+        frmMatArtiklaSif.ShowDialog()
+    End Sub
+
+    Private Sub StampaKomitenataToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StampaKomitenataToolStripMenuItem.Click
+        frmMatKomitentSif.ShowDialog()
+    End Sub
+
+    ''' <summary>The lists that frmMatSif prints, chosen by vTabelaP.</summary>
+    Private Sub StampaSifarnika_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StampaObjekataToolStripMenuItem.Click, StampaKontaToolStripMenuItem.Click, StampaVrstaDokumenataToolStripMenuItem.Click, StampaVrstaPromenaToolStripMenuItem.Click
+        If sender Is StampaObjekataToolStripMenuItem Then vTabelaP = "MatRac"
+        If sender Is StampaKontaToolStripMenuItem Then vTabelaP = "MatKonto"
+        If sender Is StampaVrstaDokumenataToolStripMenuItem Then vTabelaP = "MatVd"
+        If sender Is StampaVrstaPromenaToolStripMenuItem Then vTabelaP = "MatVp"
+        frmMatSif.ShowDialog()
+    End Sub
+
 End Class

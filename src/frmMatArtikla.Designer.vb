@@ -51,6 +51,7 @@ Partial Class frmMatArtikla
         Me._lbl_0.Name = "_lbl_0"
         Me._lbl_0.Size = New System.Drawing.Size(95, 23)
         Me._lbl_0.Text = "SIFRA"
+        Me._lbl_0.TabIndex = 50
         '
         'T1
         '
@@ -66,6 +67,7 @@ Partial Class frmMatArtikla
         Me._lbl_1.Name = "_lbl_1"
         Me._lbl_1.Size = New System.Drawing.Size(95, 23)
         Me._lbl_1.Text = "NAZIV"
+        Me._lbl_1.TabIndex = 51
         '
         'T2
         '
@@ -82,6 +84,7 @@ Partial Class frmMatArtikla
         Me._lbl_2.Name = "_lbl_2"
         Me._lbl_2.Size = New System.Drawing.Size(95, 23)
         Me._lbl_2.Text = "JED. MERE"
+        Me._lbl_2.TabIndex = 52
         '
         'T3
         '
@@ -98,6 +101,7 @@ Partial Class frmMatArtikla
         Me._lbl_3.Name = "_lbl_3"
         Me._lbl_3.Size = New System.Drawing.Size(95, 23)
         Me._lbl_3.Text = "TARIFNI BROJ"
+        Me._lbl_3.TabIndex = 53
         '
         'T4
         '
@@ -114,6 +118,7 @@ Partial Class frmMatArtikla
         Me._lbl_4.Name = "_lbl_4"
         Me._lbl_4.Size = New System.Drawing.Size(95, 23)
         Me._lbl_4.Text = "TIP"
+        Me._lbl_4.TabIndex = 54
         '
         'T5
         '
@@ -130,6 +135,7 @@ Partial Class frmMatArtikla
         Me._lbl_5.Name = "_lbl_5"
         Me._lbl_5.Size = New System.Drawing.Size(95, 23)
         Me._lbl_5.Text = "INDIKATOR"
+        Me._lbl_5.TabIndex = 55
         '
         'T6
         '
@@ -146,6 +152,7 @@ Partial Class frmMatArtikla
         Me._lbl_6.Name = "_lbl_6"
         Me._lbl_6.Size = New System.Drawing.Size(95, 23)
         Me._lbl_6.Text = "INDIKATOR VA"
+        Me._lbl_6.TabIndex = 56
         '
         'T7
         '
@@ -162,6 +169,7 @@ Partial Class frmMatArtikla
         Me._lbl_7.Name = "_lbl_7"
         Me._lbl_7.Size = New System.Drawing.Size(95, 23)
         Me._lbl_7.Text = "TAKSA"
+        Me._lbl_7.TabIndex = 57
         '
         'T8
         '
@@ -178,6 +186,7 @@ Partial Class frmMatArtikla
         Me._lbl_8.Name = "_lbl_8"
         Me._lbl_8.Size = New System.Drawing.Size(95, 23)
         Me._lbl_8.Text = "PLANSKA CENA"
+        Me._lbl_8.TabIndex = 58
         '
         'T9
         '
@@ -194,6 +203,7 @@ Partial Class frmMatArtikla
         Me._lbl_9.Name = "_lbl_9"
         Me._lbl_9.Size = New System.Drawing.Size(95, 23)
         Me._lbl_9.Text = "TEZINA"
+        Me._lbl_9.TabIndex = 59
         '
         'T10
         '
@@ -210,6 +220,7 @@ Partial Class frmMatArtikla
         Me._lbl_10.Name = "_lbl_10"
         Me._lbl_10.Size = New System.Drawing.Size(95, 23)
         Me._lbl_10.Text = "BARKOD"
+        Me._lbl_10.TabIndex = 60
         '
         'T11
         '
@@ -227,6 +238,7 @@ Partial Class frmMatArtikla
         Me.lblHELP.Name = "lblHELP"
         Me.lblHELP.Size = New System.Drawing.Size(344, 29)
         Me.lblHELP.Text = "ENTER=napred   ESC=nazad   F2=nalazenje   F11=brisanje   F12=kraj rada"
+        Me.lblHELP.TabIndex = 80
         Me.lblHELP.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         '_lbl_20
@@ -235,6 +247,7 @@ Partial Class frmMatArtikla
         Me._lbl_20.Name = "_lbl_20"
         Me._lbl_20.Size = New System.Drawing.Size(73, 23)
         Me._lbl_20.Text = "Najveca sifra"
+        Me._lbl_20.TabIndex = 70
         '
         'lbl21
         '
@@ -242,6 +255,7 @@ Partial Class frmMatArtikla
         Me.lbl21.Location = New System.Drawing.Point(100, 339)
         Me.lbl21.Name = "lbl21"
         Me.lbl21.Size = New System.Drawing.Size(90, 20)
+        Me.lbl21.TabIndex = 81
         Me.lbl21.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
         'cmdStampaj

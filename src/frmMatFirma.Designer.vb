@@ -43,6 +43,7 @@ Partial Class frmMatFirma
         Me._lbl_0.Name = "_lbl_0"
         Me._lbl_0.Size = New System.Drawing.Size(95, 23)
         Me._lbl_0.Text = "SIFRA"
+        Me._lbl_0.TabIndex = 50
         '
         'T1
         '
@@ -58,6 +59,7 @@ Partial Class frmMatFirma
         Me._lbl_1.Name = "_lbl_1"
         Me._lbl_1.Size = New System.Drawing.Size(95, 23)
         Me._lbl_1.Text = "NAZIV"
+        Me._lbl_1.TabIndex = 51
         '
         'T2
         '
@@ -74,6 +76,7 @@ Partial Class frmMatFirma
         Me._lbl_2.Name = "_lbl_2"
         Me._lbl_2.Size = New System.Drawing.Size(95, 23)
         Me._lbl_2.Text = "MESTO"
+        Me._lbl_2.TabIndex = 52
         '
         'T3
         '
@@ -90,6 +93,7 @@ Partial Class frmMatFirma
         Me._lbl_3.Name = "_lbl_3"
         Me._lbl_3.Size = New System.Drawing.Size(95, 23)
         Me._lbl_3.Text = "PIB"
+        Me._lbl_3.TabIndex = 53
         '
         'T4
         '
@@ -106,6 +110,7 @@ Partial Class frmMatFirma
         Me._lbl_4.Name = "_lbl_4"
         Me._lbl_4.Size = New System.Drawing.Size(95, 23)
         Me._lbl_4.Text = "PDV (DA/NE)"
+        Me._lbl_4.TabIndex = 54
         '
         'T5
         '
@@ -122,6 +127,7 @@ Partial Class frmMatFirma
         Me._lbl_5.Name = "_lbl_5"
         Me._lbl_5.Size = New System.Drawing.Size(95, 23)
         Me._lbl_5.Text = "SIFARNIK"
+        Me._lbl_5.TabIndex = 55
         '
         'T6
         '
@@ -138,6 +144,7 @@ Partial Class frmMatFirma
         Me._lbl_6.Name = "_lbl_6"
         Me._lbl_6.Size = New System.Drawing.Size(95, 23)
         Me._lbl_6.Text = "FOLDER ATESTA"
+        Me._lbl_6.TabIndex = 56
         '
         'T7
         '
@@ -155,6 +162,7 @@ Partial Class frmMatFirma
         Me.lblHELP.Name = "lblHELP"
         Me.lblHELP.Size = New System.Drawing.Size(344, 29)
         Me.lblHELP.Text = "ENTER=napred   ESC=nazad   F2=nalazenje   F11=brisanje   F12=kraj rada"
+        Me.lblHELP.TabIndex = 80
         Me.lblHELP.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         '_lbl_20
@@ -163,6 +171,7 @@ Partial Class frmMatFirma
         Me._lbl_20.Name = "_lbl_20"
         Me._lbl_20.Size = New System.Drawing.Size(73, 23)
         Me._lbl_20.Text = "Najveca sifra"
+        Me._lbl_20.TabIndex = 70
         '
         'lbl21
         '
@@ -170,6 +179,7 @@ Partial Class frmMatFirma
         Me.lbl21.Location = New System.Drawing.Point(100, 239)
         Me.lbl21.Name = "lbl21"
         Me.lbl21.Size = New System.Drawing.Size(90, 20)
+        Me.lbl21.TabIndex = 81
         Me.lbl21.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
         'cmdStampaj

@@ -39,6 +39,7 @@ Partial Class frmMatRac
         Me._lbl_0.Name = "_lbl_0"
         Me._lbl_0.Size = New System.Drawing.Size(95, 23)
         Me._lbl_0.Text = "SIFRA"
+        Me._lbl_0.TabIndex = 50
         '
         'T1
         '
@@ -54,6 +55,7 @@ Partial Class frmMatRac
         Me._lbl_1.Name = "_lbl_1"
         Me._lbl_1.Size = New System.Drawing.Size(95, 23)
         Me._lbl_1.Text = "NAZIV"
+        Me._lbl_1.TabIndex = 51
         '
         'T2
         '
@@ -70,6 +72,7 @@ Partial Class frmMatRac
         Me._lbl_2.Name = "_lbl_2"
         Me._lbl_2.Size = New System.Drawing.Size(95, 23)
         Me._lbl_2.Text = "KONTO"
+        Me._lbl_2.TabIndex = 52
         '
         'T3
         '
@@ -86,6 +89,7 @@ Partial Class frmMatRac
         Me._lbl_3.Name = "_lbl_3"
         Me._lbl_3.Size = New System.Drawing.Size(95, 23)
         Me._lbl_3.Text = "INDIKATOR"
+        Me._lbl_3.TabIndex = 53
         '
         'T4
         '
@@ -102,6 +106,7 @@ Partial Class frmMatRac
         Me._lbl_4.Name = "_lbl_4"
         Me._lbl_4.Size = New System.Drawing.Size(95, 23)
         Me._lbl_4.Text = "TIP"
+        Me._lbl_4.TabIndex = 54
         '
         'T5
         '
@@ -119,6 +124,7 @@ Partial Class frmMatRac
         Me.lblHELP.Name = "lblHELP"
         Me.lblHELP.Size = New System.Drawing.Size(344, 29)
         Me.lblHELP.Text = "ENTER=napred   ESC=nazad   F2=nalazenje   F11=brisanje   F12=kraj rada"
+        Me.lblHELP.TabIndex = 80
         Me.lblHELP.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         '_lbl_20
@@ -127,6 +133,7 @@ Partial Class frmMatRac
         Me._lbl_20.Name = "_lbl_20"
         Me._lbl_20.Size = New System.Drawing.Size(73, 23)
         Me._lbl_20.Text = "Najveca sifra"
+        Me._lbl_20.TabIndex = 70
         '
         'lbl21
         '
@@ -134,6 +141,7 @@ Partial Class frmMatRac
         Me.lbl21.Location = New System.Drawing.Point(100, 189)
         Me.lbl21.Name = "lbl21"
         Me.lbl21.Size = New System.Drawing.Size(90, 20)
+        Me.lbl21.TabIndex = 81
         Me.lbl21.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
         'cmdStampaj

@@ -35,6 +35,7 @@ Partial Class frmMatVp
         Me._lbl_0.Name = "_lbl_0"
         Me._lbl_0.Size = New System.Drawing.Size(95, 23)
         Me._lbl_0.Text = "SIFRA"
+        Me._lbl_0.TabIndex = 50
         '
         'T1
         '
@@ -50,6 +51,7 @@ Partial Class frmMatVp
         Me._lbl_1.Name = "_lbl_1"
         Me._lbl_1.Size = New System.Drawing.Size(95, 23)
         Me._lbl_1.Text = "NAZIV"
+        Me._lbl_1.TabIndex = 51
         '
         'T2
         '
@@ -66,6 +68,7 @@ Partial Class frmMatVp
         Me._lbl_2.Name = "_lbl_2"
         Me._lbl_2.Size = New System.Drawing.Size(95, 23)
         Me._lbl_2.Text = "KONTO"
+        Me._lbl_2.TabIndex = 52
         '
         'T3
         '
@@ -83,6 +86,7 @@ Partial Class frmMatVp
         Me.lblHELP.Name = "lblHELP"
         Me.lblHELP.Size = New System.Drawing.Size(344, 29)
         Me.lblHELP.Text = "ENTER=napred   ESC=nazad   F2=nalazenje   F11=brisanje   F12=kraj rada"
+        Me.lblHELP.TabIndex = 80
         Me.lblHELP.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         '_lbl_20
@@ -91,6 +95,7 @@ Partial Class frmMatVp
         Me._lbl_20.Name = "_lbl_20"
         Me._lbl_20.Size = New System.Drawing.Size(73, 23)
         Me._lbl_20.Text = "Najveca sifra"
+        Me._lbl_20.TabIndex = 70
         '
         'lbl21
         '
@@ -98,6 +103,7 @@ Partial Class frmMatVp
         Me.lbl21.Location = New System.Drawing.Point(100, 139)
         Me.lbl21.Name = "lbl21"
         Me.lbl21.Size = New System.Drawing.Size(90, 20)
+        Me.lbl21.TabIndex = 81
         Me.lbl21.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
         'cmdStampaj

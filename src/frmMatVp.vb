@@ -27,7 +27,7 @@ Public Class frmMatVp
                         End If
                         PrikaziZapis(CInt(Val(StojiNaTB.Text)))
                         Skok(StojiNaTB)
-                    Case "T2", "T3"
+                    Case "T2"
                         If StojiNaTB.Text = "" Then
                             StojiNaTB.Focus()
                             Exit Sub
