@@ -37,12 +37,26 @@ Partial Class frmMagacinsko
         Me.StampaKontaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StampaVrstaDokumenataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StampaVrstaPromenaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.IzvestajiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ObradaStanjaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StanjeMagacinaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LagerListaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LagerListaRegalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KarticaMagacinaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KarticaRegalToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KarticaRobeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KarticaKomitentaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KarticaKontaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AlatiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PreostaliAtestiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.IzmenaBazeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrenosSaServeraToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SifarniciToolStripMenuItem, Me.StampaSifarnikaToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SifarniciToolStripMenuItem, Me.StampaSifarnikaToolStripMenuItem, Me.IzvestajiToolStripMenuItem, Me.AlatiToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1000, 24)
@@ -135,6 +149,78 @@ Partial Class frmMagacinsko
         Me.StampaVrstaPromenaToolStripMenuItem.Name = "StampaVrstaPromenaToolStripMenuItem"
         Me.StampaVrstaPromenaToolStripMenuItem.Text = "Vrste promena"
         '
+        'IzvestajiToolStripMenuItem
+        '
+        Me.IzvestajiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ObradaStanjaToolStripMenuItem, Me.StanjeMagacinaToolStripMenuItem, Me.LagerListaToolStripMenuItem, Me.LagerListaRegalToolStripMenuItem, Me.KarticaMagacinaToolStripMenuItem, Me.KarticaRegalToolStripMenuItem, Me.KarticaRobeToolStripMenuItem, Me.KarticaKomitentaToolStripMenuItem, Me.KarticaKontaToolStripMenuItem})
+        Me.IzvestajiToolStripMenuItem.Name = "IzvestajiToolStripMenuItem"
+        Me.IzvestajiToolStripMenuItem.Text = "Obrada i izvestaji"
+        '
+        'ObradaStanjaToolStripMenuItem
+        '
+        Me.ObradaStanjaToolStripMenuItem.Name = "ObradaStanjaToolStripMenuItem"
+        Me.ObradaStanjaToolStripMenuItem.Text = "Obrada stanja"
+        '
+        'StanjeMagacinaToolStripMenuItem
+        '
+        Me.StanjeMagacinaToolStripMenuItem.Name = "StanjeMagacinaToolStripMenuItem"
+        Me.StanjeMagacinaToolStripMenuItem.Text = "Stanje magacina"
+        '
+        'LagerListaToolStripMenuItem
+        '
+        Me.LagerListaToolStripMenuItem.Name = "LagerListaToolStripMenuItem"
+        Me.LagerListaToolStripMenuItem.Text = "Lager lista"
+        '
+        'LagerListaRegalToolStripMenuItem
+        '
+        Me.LagerListaRegalToolStripMenuItem.Name = "LagerListaRegalToolStripMenuItem"
+        Me.LagerListaRegalToolStripMenuItem.Text = "Lager lista (druga)"
+        '
+        'KarticaMagacinaToolStripMenuItem
+        '
+        Me.KarticaMagacinaToolStripMenuItem.Name = "KarticaMagacinaToolStripMenuItem"
+        Me.KarticaMagacinaToolStripMenuItem.Text = "Magacinska kartica"
+        '
+        'KarticaRegalToolStripMenuItem
+        '
+        Me.KarticaRegalToolStripMenuItem.Name = "KarticaRegalToolStripMenuItem"
+        Me.KarticaRegalToolStripMenuItem.Text = "Magacinska kartica po regalima"
+        '
+        'KarticaRobeToolStripMenuItem
+        '
+        Me.KarticaRobeToolStripMenuItem.Name = "KarticaRobeToolStripMenuItem"
+        Me.KarticaRobeToolStripMenuItem.Text = "Kartica robe"
+        '
+        'KarticaKomitentaToolStripMenuItem
+        '
+        Me.KarticaKomitentaToolStripMenuItem.Name = "KarticaKomitentaToolStripMenuItem"
+        Me.KarticaKomitentaToolStripMenuItem.Text = "Analiticka kartica komitenta"
+        '
+        'KarticaKontaToolStripMenuItem
+        '
+        Me.KarticaKontaToolStripMenuItem.Name = "KarticaKontaToolStripMenuItem"
+        Me.KarticaKontaToolStripMenuItem.Text = "Kartica konta"
+        '
+        'AlatiToolStripMenuItem
+        '
+        Me.AlatiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PreostaliAtestiToolStripMenuItem, Me.IzmenaBazeToolStripMenuItem, Me.PrenosSaServeraToolStripMenuItem})
+        Me.AlatiToolStripMenuItem.Name = "AlatiToolStripMenuItem"
+        Me.AlatiToolStripMenuItem.Text = "Alati"
+        '
+        'PreostaliAtestiToolStripMenuItem
+        '
+        Me.PreostaliAtestiToolStripMenuItem.Name = "PreostaliAtestiToolStripMenuItem"
+        Me.PreostaliAtestiToolStripMenuItem.Text = "Preostali atesti"
+        '
+        'IzmenaBazeToolStripMenuItem
+        '
+        Me.IzmenaBazeToolStripMenuItem.Name = "IzmenaBazeToolStripMenuItem"
+        Me.IzmenaBazeToolStripMenuItem.Text = "Odrzavanje baze"
+        '
+        'PrenosSaServeraToolStripMenuItem
+        '
+        Me.PrenosSaServeraToolStripMenuItem.Name = "PrenosSaServeraToolStripMenuItem"
+        Me.PrenosSaServeraToolStripMenuItem.Text = "Prenos sa servera"
+        '
         'frmMagacinsko
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -168,4 +254,18 @@ Partial Class frmMagacinsko
     Friend WithEvents StampaKontaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StampaVrstaDokumenataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StampaVrstaPromenaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IzvestajiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ObradaStanjaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StanjeMagacinaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LagerListaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LagerListaRegalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KarticaMagacinaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KarticaRegalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KarticaRobeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KarticaKomitentaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KarticaKontaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreostaliAtestiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IzmenaBazeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrenosSaServeraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -58,4 +58,48 @@ Public Class frmMagacinsko
         frmMatSif.ShowDialog()
     End Sub
 
+    Private Sub ObradaStanjaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ObradaStanjaToolStripMenuItem.Click
+        frmMagObrada.ShowDialog()
+    End Sub
+
+    Private Sub StanjeMagacinaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StanjeMagacinaToolStripMenuItem.Click
+        frmMagStanjeSif.ShowDialog()
+    End Sub
+
+    ''' <summary>frmMagLagerL and frmMagKartica show one of their two layouts by TipKL.</summary>
+    Private Sub LagerLista_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LagerListaToolStripMenuItem.Click, LagerListaRegalToolStripMenuItem.Click
+        TipKL = If(sender Is LagerListaToolStripMenuItem, 1, 2)
+        frmMagLagerL.ShowDialog()
+    End Sub
+
+    Private Sub KarticaMagacina_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KarticaMagacinaToolStripMenuItem.Click, KarticaRegalToolStripMenuItem.Click
+        TipKL = If(sender Is KarticaMagacinaToolStripMenuItem, 1, 2)
+        frmMagKartica.ShowDialog()
+    End Sub
+
+    Private Sub KarticaRobeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KarticaRobeToolStripMenuItem.Click
+        frmRobKarticaSif.ShowDialog()
+    End Sub
+
+    Private Sub KarticaKomitentaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KarticaKomitentaToolStripMenuItem.Click
+        TipK = 1
+        frmFAKartica.ShowDialog()
+    End Sub
+
+    Private Sub KarticaKontaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KarticaKontaToolStripMenuItem.Click
+        frmGridKartica.ShowDialog()
+    End Sub
+
+    Private Sub PreostaliAtestiToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreostaliAtestiToolStripMenuItem.Click
+        frmMagPreostaliAtesti.ShowDialog()
+    End Sub
+
+    Private Sub IzmenaBazeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles IzmenaBazeToolStripMenuItem.Click
+        frmIzmenaBaze.ShowDialog()
+    End Sub
+
+    Private Sub PrenosSaServeraToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrenosSaServeraToolStripMenuItem.Click
+        frmMagPrenosSaServera1.ShowDialog()
+    End Sub
+
 End Class
