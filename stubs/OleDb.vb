@@ -159,12 +159,12 @@ Namespace Global.System.Data.OleDb
         ''' <summary>The SQLite command for this one: the saved query or the rewritten text, with its parameters.</summary>
         Friend Function ZaSqlite() As SqliteCommand
             Dim sql = CommandText
+            ' A saved query runs by its name; other text runs as it is, as Jet runs it.
             If CommandType = CommandType.StoredProcedure Then
                 Using q As New SqliteCommand("SELECT Upit FROM MSysQueries WHERE Naziv = @naziv", Connection.Sqlite)
                     q.Parameters.AddWithValue("@naziv", CommandText.Trim)
-                    sql = CStr(q.ExecuteScalar)
+                    sql = If(CStr(q.ExecuteScalar), CommandText)
                 End Using
-                If sql Is Nothing Then Throw New InvalidOperationException("The saved query '" & CommandText.Trim & "' does not exist.")
             End If
             Dim cmd As New SqliteCommand(JetSql.Prevedi(sql, Connection), Connection.Sqlite)
             For i As Integer = 0 To Parameters.Count - 1

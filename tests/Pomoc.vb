@@ -89,15 +89,18 @@ Public Module Pomoc
     End Function
 
     ''' <summary>Answers the next modal window (a message box or a dialog) with the given result, and tells what it showed.</summary>
-    Public Function Odgovori(ByVal rezultat As DialogResult) As Func(Of String)
+    Public Function Odgovori(ByVal ParamArray rezultati() As DialogResult) As Func(Of String)
         Dim tekst As String = Nothing
+        Dim i As Integer = 0
+        Dim odgovoreni As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       t.Stop()
+                                   If f.Modal AndAlso f.DialogResult = DialogResult.None AndAlso odgovoreni.Add(f) Then
                                        tekst = f.Text & ": " & String.Join(" ", From c As Control In f.Controls Select c.Text)
-                                       f.DialogResult = rezultat
+                                       f.DialogResult = rezultati(i)
+                                       i += 1
+                                       If i = rezultati.Length Then t.Stop()
                                        Exit For
                                    End If
                                Next
