@@ -35,7 +35,7 @@ Public Class frmMagAtest
                     Artikal = Red1.Item("GODINA") & "-" & Red1.Item("Magacin") & "-" & Red1.Item("BROJNABAVKE") & "-" & Red1.Item("SifArtikla")
                     putAtest = putAtest1 & "\" & Artikal & ".jpg"
                     If IO.File.Exists(putAtest) Then
-                        WorkingImage1 = Image.FromFile(putAtest)
+                        WorkingImage1 = Image.FromFile(putAtest.Replace("\", IO.Path.DirectorySeparatorChar))
                         WorkingImage1.Save(oStream, WorkingImage1.RawFormat)
                         Dim myImageBytes1() As Byte = oStream.GetBuffer
                         drNewRow = dtWriteTable.NewRow

@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Partial Public Class frmMagOtp
     Inherits System.Windows.Forms.Form
 
-    Private Sub T1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles T2.KeyDown, T5.KeyDown, T4.KeyDown, T6.KeyDown, T3.KeyDown, T0.KeyDown, T7.KeyDown, T8.KeyDown, T9.KeyDown, T10.KeyDown, T11.KeyDown, T12.KeyDown, T13.KeyDown, T14.KeyDown, T15.KeyDown, T18.KeyDown, T17.KeyDown, T16.KeyDown, T1.KeyDown, T19.KeyDown
+    Private Sub T1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles T2.KeyDown, T5.KeyDown, T4.KeyDown, T6.KeyDown, T3.KeyDown, T0.KeyDown, T7.KeyDown, T8.KeyDown, T9.KeyDown, T10.KeyDown, T11.KeyDown, T12.KeyDown, T13.KeyDown, T14.KeyDown, T15.KeyDown, T18.KeyDown, T17.KeyDown, T16.KeyDown, T1.KeyDown, T19.KeyDown, T20.KeyDown, T21.KeyDown, T22.KeyDown, T23.KeyDown, T24.KeyDown, T25.KeyDown, T26.KeyDown, T27.KeyDown, T28.KeyDown
         StojiNaTB = sender
         ImePolja = StojiNaTB.Name
         Dim Dan As Double

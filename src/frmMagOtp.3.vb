@@ -12,8 +12,7 @@ Partial Public Class frmMagOtp
     Public WithEvents cmdStampa As System.Windows.Forms.Button
     Public WithEvents lblHELP As System.Windows.Forms.Label
 
-    Private Sub cmdIspravkaZaglavlja_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub cmdIspravkaZaglavlja_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdIspravkaZaglavlja.Click
         ' Header correction runs only for an existing document in correction mode. Otherwise
         ' nothing is touched.
         If vbooPostoji = False Then Exit Sub
@@ -104,7 +103,7 @@ Partial Public Class frmMagOtp
 
     End Sub
 
-    Private Sub cmdUnos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdUnos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUnos.Click
         cmdIspravkaZaglavlja.Enabled = False
         Unos()
     End Sub
@@ -136,7 +135,7 @@ Partial Public Class frmMagOtp
 
     End Sub
 
-    Private Sub cmdNov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdNov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNov.Click
         ' A new document starts with no existing rows and no correction mode. All actions stay
         ' disabled until entry begins at T1.
         vIspravkaGrid = False
@@ -173,7 +172,7 @@ Partial Public Class frmMagOtp
         Call Najveca(vTabela, Magacin)
     End Sub
 
-    Private Sub cmdStampa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdStampa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStampa.Click
         ' These globals are set before the modal print dialog opens, so it sees them from the
         ' start. ZadatBroj is 0 when T2 is not numeric.
         StampaIzGrida = False
@@ -314,27 +313,27 @@ Partial Public Class frmMagOtp
 
     End Sub
 
-    Private Sub NovToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NovToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NovToolStripMenuItem.Click
         cmdNov_Click(sender, e)
     End Sub
 
-    Private Sub DopuniDokumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DopuniDokumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DopuniDokumentToolStripMenuItem.Click
         cmdUnos_Click(sender, e)
     End Sub
 
-    Private Sub IspraviDokumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IspraviDokumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IspraviDokumentToolStripMenuItem.Click
         Ispravka()
     End Sub
 
-    Private Sub IspraviZaglavljeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IspraviZaglavljeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IspraviZaglavljeToolStripMenuItem.Click
         cmdIspravkaZaglavlja_Click(sender, e)
     End Sub
 
-    Private Sub StampajDokumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StampajDokumentToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StampajDokumentToolStripMenuItem.Click
         cmdStampa_Click(sender, e)
     End Sub
 
-    Private Sub BrisiStavkuToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BrisiStavkuToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrisiStavkuToolStripMenuItem.Click
         ' Items can be deleted only from a document that exists.
         If vbooPostoji Then
             BrisiZapis()
@@ -344,7 +343,7 @@ Partial Public Class frmMagOtp
         End If
     End Sub
 
-    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If vbooIspravka And vbooPostoji Then
             inde = 0 : inde = e.RowIndex
             ' A click on the column header gives RowIndex -1, which is not a data row.
@@ -359,16 +358,15 @@ Partial Public Class frmMagOtp
         End If
     End Sub
 
-    Private Sub LagerListaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub LagerListaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LagerListaToolStripMenuItem.Click
         frmMagLagerL.ShowDialog()
     End Sub
 
-    Private Sub KarticaRobeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub KarticaRobeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KarticaRobeToolStripMenuItem.Click
         frmMagKartica.ShowDialog()
     End Sub
 
-    Private Sub cmdKraj_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdKraj_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdKraj.Click
         Me.Close()
     End Sub
     Private Sub frmMagOtp_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -381,7 +379,7 @@ Partial Public Class frmMagOtp
     Private Sub ResizeMinMax(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         MinMaxForma(Me)
     End Sub
-    Private Sub cmdStampaAtesta_Click(sender As Object, e As EventArgs)
+    Private Sub cmdStampaAtesta_Click(sender As Object, e As EventArgs) Handles cmdStampaAtesta.Click
         AtestBrDok = Val(T2.Text)
         ' The wait cursor covers the modal certificate dialog and is restored when it closes.
         Me.Cursor = Cursors.WaitCursor

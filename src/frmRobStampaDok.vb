@@ -54,7 +54,7 @@ Public Class frmRobStampaDok
         Select Case e.KeyCode
             Case Keys.Enter
                 Select Case ImePolja
-                    Case "T7"
+                    Case "T3"
                         cmdPrikazi.Focus()
                     Case Else
 

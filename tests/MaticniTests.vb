@@ -14,10 +14,6 @@ Public Class MaticniTests
         Next
     End Sub
 
-    Private Function Viewer(ByVal f As Form) As String
-        Return f.Controls.Find("CrystalReportViewer1", True)(0).Text
-    End Function
-
     <Fact>
     Public Sub Firms_AddChangeDelete_SameCodeMakesNoSecondRecord_ListPrints()
         Dim put = NovaBaza()

@@ -8,10 +8,6 @@ Public Class ObradaTests
         Return f
     End Function
 
-    Private Function Viewer(ByVal f As Form) As String
-        Return f.Controls.Find("CrystalReportViewer1", True)(0).Text
-    End Function
-
     Private Const Kolone = "INSERT INTO {0} (Firma, Magacin, BrojDokumenta, RB, DatDokumenta, Konto, Vd, Nalog, Vp, SifKomitenta, BrojDokDrugi, Sifarnik, SifArtikla, RegalnoMesto, GODINA, BROJNABAVKE, NazivTabele, DatumS, {1}) VALUES (1, 100, {2}, 1, '{3} 00:00:00', '1320', 1, 0, 1, 10, '', 1, 'A', 'R1', 26, {4}, '{0}', '{3} 00:00:00', {5});"
 
     <Fact>

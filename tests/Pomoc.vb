@@ -62,7 +62,7 @@ Public Module Pomoc
     Public Sub Prijavljen(ByVal put As String)
         Izvrsi(put, "INSERT INTO MatFirma VALUES (1, 'Firma', 'Beograd', '1', 'DA', 1, ' '); INSERT INTO MatRac VALUES (1, 100, 'Magacin', 'VP', '1320', 1);")
         Otvori(put)
-        vlngSIFRA_FIRME = 1 : vlngSifarnik = 1 : vlngGODINA = Today.Year - 2000
+        vlngSIFRA_FIRME = 1 : vlngSifarnik = 1 : vlngGODINA = Today.Year - 2000 : PosTex = "T4"
         ObjekatMag(1, 100)
     End Sub
 
@@ -107,5 +107,24 @@ Public Module Pomoc
                            End Sub
         t.Start()
         Return Function() tekst
+    End Function
+    ''' <summary>When the next modal window opens, does with it what a user would, then closes it.</summary>
+    Public Sub UDijalogu(ByVal akcija As Action(Of Form))
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       t.Stop()
+                                       akcija(f)
+                                       If f.Visible Then f.DialogResult = DialogResult.Cancel
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Public Function Viewer(ByVal f As Form) As String
+        Return f.Controls.Find("CrystalReportViewer1", True)(0).Text
     End Function
 End Module
