@@ -1,7 +1,7 @@
 Partial Public Class frmMagPri
     Inherits System.Windows.Forms.Form
 
-    Private myTable1 As DataTable
+    Private myTable1 As New DataTable
     Private Red1 As DataRow
     Private vbooIspravka, vbooPostoji As Boolean
     Private TekuciRed As Int32
@@ -77,7 +77,7 @@ Partial Public Class frmMagPri
     ''' Acts only in edit mode on an existing record. A header click gives RowIndex -1 and is
     ''' ignored.
     ''' </summary>
-    Private Sub DataGridView1_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If (vbooIspravka = True And vbooPostoji = True) Then
             inde = 0
             inde = e.RowIndex
@@ -94,18 +94,18 @@ Partial Public Class frmMagPri
         End If
     End Sub
 
-    Private Sub KarticaRobeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub KarticaRobeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KarticaRobeToolStripMenuItem.Click
         frmMagKartica.ShowDialog()
     End Sub
 
-    Private Sub LagerListaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LagerListaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LagerListaToolStripMenuItem.Click
         frmMagLagerL.ShowDialog()
     End Sub
-    Private Sub cmdKraj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdKraj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdKraj.Click
         Me.Close()
     End Sub
 
-    Private Sub frmMagPri_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmMagPri_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Mag is reset when this form closes.
         Mag = False
         CloseMinForma(Me)
@@ -113,7 +113,7 @@ Partial Public Class frmMagPri
         Me.Dispose()
     End Sub
 
-    Private Sub ResizeMinMax(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ResizeMinMax(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
         MinMaxForma(Me)
     End Sub
 
