@@ -51,12 +51,19 @@ Partial Class frmMagacinsko
         Me.PreostaliAtestiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.IzmenaBazeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrenosSaServeraToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DokumentiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrijemniceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OtpremniceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OstalePromeneToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrebovanjaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PopisToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PredracuniToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SifarniciToolStripMenuItem, Me.StampaSifarnikaToolStripMenuItem, Me.IzvestajiToolStripMenuItem, Me.AlatiToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DokumentiToolStripMenuItem, Me.SifarniciToolStripMenuItem, Me.StampaSifarnikaToolStripMenuItem, Me.IzvestajiToolStripMenuItem, Me.AlatiToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1000, 24)
@@ -221,6 +228,42 @@ Partial Class frmMagacinsko
         Me.PrenosSaServeraToolStripMenuItem.Name = "PrenosSaServeraToolStripMenuItem"
         Me.PrenosSaServeraToolStripMenuItem.Text = "Prenos sa servera"
         '
+        'DokumentiToolStripMenuItem
+        '
+        Me.DokumentiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PrijemniceToolStripMenuItem, Me.OtpremniceToolStripMenuItem, Me.OstalePromeneToolStripMenuItem, Me.TrebovanjaToolStripMenuItem, Me.PopisToolStripMenuItem, Me.PredracuniToolStripMenuItem})
+        Me.DokumentiToolStripMenuItem.Name = "DokumentiToolStripMenuItem"
+        Me.DokumentiToolStripMenuItem.Text = "Dokumenti"
+        '
+        'PrijemniceToolStripMenuItem
+        '
+        Me.PrijemniceToolStripMenuItem.Name = "PrijemniceToolStripMenuItem"
+        Me.PrijemniceToolStripMenuItem.Text = "Prijemnice"
+        '
+        'OtpremniceToolStripMenuItem
+        '
+        Me.OtpremniceToolStripMenuItem.Name = "OtpremniceToolStripMenuItem"
+        Me.OtpremniceToolStripMenuItem.Text = "Otpremnice"
+        '
+        'OstalePromeneToolStripMenuItem
+        '
+        Me.OstalePromeneToolStripMenuItem.Name = "OstalePromeneToolStripMenuItem"
+        Me.OstalePromeneToolStripMenuItem.Text = "Ostale promene"
+        '
+        'TrebovanjaToolStripMenuItem
+        '
+        Me.TrebovanjaToolStripMenuItem.Name = "TrebovanjaToolStripMenuItem"
+        Me.TrebovanjaToolStripMenuItem.Text = "Trebovanja"
+        '
+        'PopisToolStripMenuItem
+        '
+        Me.PopisToolStripMenuItem.Name = "PopisToolStripMenuItem"
+        Me.PopisToolStripMenuItem.Text = "Popis"
+        '
+        'PredracuniToolStripMenuItem
+        '
+        Me.PredracuniToolStripMenuItem.Name = "PredracuniToolStripMenuItem"
+        Me.PredracuniToolStripMenuItem.Text = "Predracuni"
+        '
         'frmMagacinsko
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -268,4 +311,11 @@ Partial Class frmMagacinsko
     Friend WithEvents PreostaliAtestiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents IzmenaBazeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrenosSaServeraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DokumentiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrijemniceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OtpremniceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OstalePromeneToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrebovanjaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PopisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PredracuniToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

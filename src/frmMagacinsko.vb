@@ -102,4 +102,21 @@ Public Class frmMagacinsko
         frmMagPrenosSaServera1.ShowDialog()
     End Sub
 
+    ''' <summary>
+    ''' Each document kind opens its list, frmGridDok, which reads which editor (NazivForme.Name),
+    ''' its table (vTabelaP), its list layout (TipK) and its title (NasForm).
+    ''' </summary>
+    Private Sub Dokumenti_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrijemniceToolStripMenuItem.Click, OtpremniceToolStripMenuItem.Click, OstalePromeneToolStripMenuItem.Click, TrebovanjaToolStripMenuItem.Click, PopisToolStripMenuItem.Click, PredracuniToolStripMenuItem.Click
+        NazivForme = New Form
+        TipK = 0
+        If sender Is PrijemniceToolStripMenuItem Then NazivForme.Name = "frmMagPri" : vTabelaP = "MagPri"
+        If sender Is OtpremniceToolStripMenuItem Then NazivForme.Name = "frmMagOtp" : vTabelaP = "MagOtp"
+        If sender Is OstalePromeneToolStripMenuItem Then NazivForme.Name = "frmMagOst" : vTabelaP = "MagOst"
+        If sender Is TrebovanjaToolStripMenuItem Then NazivForme.Name = "frmMagTre" : vTabelaP = "MagTre" : TipK = 6
+        If sender Is PopisToolStripMenuItem Then NazivForme.Name = "frmRobPopis" : vTabelaP = "RobPopis" : TipK = 6
+        If sender Is PredracuniToolStripMenuItem Then NazivForme.Name = "frmRobPredRac" : vTabelaP = "RobPredRac"
+        NasForm = CType(sender, ToolStripMenuItem).Text
+        frmGridDok.ShowDialog()
+    End Sub
+
 End Class

@@ -111,15 +111,13 @@ Public Module Pomoc
     ''' <summary>When the next modal window opens, does with it what a user would, then closes it.</summary>
     Public Sub UDijalogu(ByVal akcija As Action(Of Form))
         Dim t As New Timer With {.Interval = 50}
+        ' The newest modal window, so a dialog opened from another dialog is the one handled.
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
-                                       t.Stop()
-                                       akcija(f)
-                                       If f.Visible Then f.DialogResult = DialogResult.Cancel
-                                       Exit For
-                                   End If
-                               Next
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(g) g.Modal)
+                               If f Is Nothing Then Exit Sub
+                               t.Stop()
+                               akcija(f)
+                               If f.Visible Then f.DialogResult = DialogResult.Cancel
                            End Sub
         t.Start()
     End Sub
