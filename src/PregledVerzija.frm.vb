@@ -41,7 +41,7 @@ Partial Public Class frmRobPredRac
                 Me.lb1.Text = strNaziv_cit
                 Me.lbKontoA.Text = strIndikator_cit
                 Me.T10.Text = Red1("SifKomitenta")
-                strSifra_cit = Me.T9.Text
+                strSifra_cit = Me.T10.Text
                 KomitentCit()
                 Me.lb5.Text = strNaziv_cit
                 Me.T11.Text = Red1("BrojOtpremnice")
