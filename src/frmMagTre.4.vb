@@ -104,6 +104,8 @@ Partial Public Class frmMagTre
         c.Magacin = CInt(PaziMag)
         c.Konto = T12.Text
         c.SifArtikla = T13.Text
+        ' A requisition names no lot: its stock is kept under the lot with no shelf, year or number.
+        c.RegalnoMesto = "" : c.GODINA = 0 : c.BROJNABAVKE = 0
         CitajCenu()
         lb11.Text = vStanje
         ' In correction mode the price box keeps the item's own price, and only the stock label is
@@ -125,6 +127,7 @@ Partial Public Class frmMagTre
             c.Magacin = CInt(PaziMag)
             c.Konto = CInt(PaziKonto)
             c.SifArtikla = .Item("SifArtikla")
+            c.RegalnoMesto = "" : c.GODINA = 0 : c.BROJNABAVKE = 0
             c.DatVeliko = .Item("DatDokumenta")
             c.CenaVeliko = 0
             c.MarzaVeliko = 0
