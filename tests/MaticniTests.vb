@@ -51,6 +51,20 @@ Public Class MaticniTests
         Unesi(f, "200", "Prodavnica", "1340", "mp", "2")
         Assert.Equal("MP", Upit(put, "SELECT Ind1 FROM MatRac WHERE Firma = 1 AND Sifra = 200"))
         Assert.Equal("200", f.lbl21.Text)
+        ' F2 finds an object by the start of its name.
+        Pomoc.Izvrsi(put, "INSERT INTO MatRac VALUES (1, 300, 'Skladiste', 'VP', '1320', 1); INSERT INTO MatRac VALUES (2, 400, 'Prodavnica druge firme', 'VP', '1320', 1);")
+        UDijalogu(Sub(d)
+                      Aktiviraj(d)
+                      d.Controls.Find("txtNaziv", True)(0).Text = "Prod"
+                      Dim grid = CType(d.Controls.Find("DataGridView2", True)(0), DataGridView)
+                      Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                      GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)})
+                  End Sub)
+        f.T1.Text = ""
+        Pritisni(f.T1, Keys.F2)
+        Aktiviraj(f)
+        Assert.Equal("200", f.T1.Text)
+        Assert.Equal("Prodavnica", f.T2.Text)
         f.Close()
         vTabelaP = "MatRac"
         Dim s = Otvori(Of frmMatSif)()
