@@ -10,12 +10,8 @@ Imports Mono.Data.Sqlite
 Namespace Global.System.Data.OleDb
 
     Public Enum OleDbType
-        [Boolean] = 11
         [Char] = 129
-        [Date] = 7
-        [Double] = 5
         [Integer] = 3
-        VarChar = 200
         VarWChar = 202
     End Enum
 
@@ -192,16 +188,6 @@ Namespace Global.System.Data.OleDb
             End Try
         End Function
 
-        Public Function ExecuteScalar() As Object
-            Try
-                Using cmd = ZaSqlite()
-                    Return cmd.ExecuteScalar
-                End Using
-            Catch ex As SqliteException
-                Throw New OleDbException(ex)
-            End Try
-        End Function
-
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
@@ -214,28 +200,6 @@ Namespace Global.System.Data.OleDb
         Friend Sub New(ByVal reader As SqliteDataReader)
             r = reader
         End Sub
-
-        Public Function Read() As Boolean
-            Return r.Read
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal i As Integer) As Object
-            Get
-                Return r.GetValue(i)
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal name As String) As Object
-            Get
-                Return r.GetValue(r.GetOrdinal(name))
-            End Get
-        End Property
-
-        Public ReadOnly Property FieldCount() As Integer
-            Get
-                Return r.FieldCount
-            End Get
-        End Property
 
         ''' <summary>Column 5 is DataType, as in Jet's.</summary>
         Public Function GetSchemaTable() As DataTable
