@@ -29,30 +29,29 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
 
     Public Class ConnectionInfo
         Public Server, Database As String
-        Public IntegratedSecurity As Boolean
 
         Public Sub SetConnection(ByVal server As String, ByVal database As String, ByVal integratedSecurity As Boolean)
             Me.Server = server
             Me.Database = database
-            Me.IntegratedSecurity = integratedSecurity
         End Sub
     End Class
 
-    Public Class DataSourceConnections
-        Private ReadOnly veze As New System.Collections.Generic.List(Of ConnectionInfo)
+    ''' <summary>A list that makes its items on first use, as the report's own collections hold them.</summary>
+    Public Class RastucaLista(Of T As New)
+        Private ReadOnly stavke As New System.Collections.Generic.List(Of T)
 
-        Default Public ReadOnly Property Item(ByVal index As Integer) As ConnectionInfo
+        Default Public ReadOnly Property Item(ByVal index As Integer) As T
             Get
-                While veze.Count <= index
-                    veze.Add(New ConnectionInfo)
+                While stavke.Count <= index
+                    stavke.Add(New T)
                 End While
-                Return veze(index)
+                Return stavke(index)
             End Get
         End Property
 
         Public ReadOnly Property Count() As Integer
             Get
-                Return veze.Count
+                Return stavke.Count
             End Get
         End Property
     End Class
@@ -101,28 +100,15 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
         Public SortDirection As CrystalDecisions.Shared.SortDirection
     End Class
 
-    Public Class SortFields
-        Private ReadOnly polja As New System.Collections.Generic.List(Of SortField)
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As SortField
-            Get
-                While polja.Count <= index
-                    polja.Add(New SortField)
-                End While
-                Return polja(index)
-            End Get
-        End Property
-    End Class
-
     Public Class DataDefinition
-        Public ReadOnly SortFields As New SortFields
+        Public ReadOnly SortFields As New RastucaLista(Of SortField)
     End Class
 
     Public Class ReportDocument
         Inherits System.ComponentModel.Component
 
         Public RecordSelectionFormula As String = ""
-        Public ReadOnly DataSourceConnections As New DataSourceConnections
+        Public ReadOnly DataSourceConnections As New RastucaLista(Of ConnectionInfo)
         Public ReadOnly Database As New Database
         Public ReadOnly DataDefinition As New DataDefinition
         Public ReadOnly Parameters As New System.Collections.Generic.Dictionary(Of String, CrystalDecisions.Shared.ParameterValues)
@@ -182,7 +168,6 @@ Namespace Global.CrystalDecisions.Windows.Forms
         Public SelectionFormula As String = ""
         Public ViewTimeSelectionFormula As String = ""
         Public DisplayGroupTree As Boolean
-        Public ZoomLevel As Integer = 100
         Private izvor As Object
 
         Public Sub New()
@@ -202,7 +187,6 @@ Namespace Global.CrystalDecisions.Windows.Forms
         End Property
 
         Public Sub Zoom(ByVal procenat As Integer)
-            ZoomLevel = procenat
         End Sub
 
         Public Overrides Sub Refresh()
