@@ -1031,13 +1031,16 @@ ByVal lpLCData As String) As Integer
         End If
     End Sub
     ''' <summary>
-    ''' Restores a minimized form and shows the hidden forms again.
+    ''' Restores a minimized form and shows the hidden forms again. The form beneath then gets its
+    ''' Activated, as Windows raises it when a dialog closes and Mono does not.
     ''' </summary>
     Public Sub CloseMinForma(ByVal KojaForma As Form)
         If KojaForma.WindowState = FormWindowState.Minimized Then
             KojaForma.WindowState = FormWindowState.Normal
             MinMaxForma(KojaForma)
         End If
+        Dim Ispod As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot KojaForma And f.Visible)
+        If Not Ispod Is Nothing Then GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ispod, New Object() {EventArgs.Empty})
     End Sub
     Public SelektovanLager As Boolean
 End Module

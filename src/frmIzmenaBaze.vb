@@ -5,6 +5,7 @@ Public Class frmIzmenaBaze
         ' With no text in the combo box, the previous vTabelaP is used again.
         If Len(ComboBox1.Text) <> 0 Then vTabelaP = ComboBox1.Text
         strSQL = "SELECT  *  FROM " & ImeTabele(vTabelaP)
+        myTable10 = New DataTable
         CitajTabelu(myTable10, strSQL, " ")
         ' An empty table leaves the grid as it was and keeps Prikazi enabled.
         If BrojRedovaW < 1 Then Exit Sub

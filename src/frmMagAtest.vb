@@ -21,7 +21,8 @@ Public Class frmMagAtest
             putAtest = ""
             If Not IO.Directory.Exists(putAtest1) Then
                 MsgBox("Ne postoji forler Atest na adresi " & putAtest1, MsgBoxStyle.Information, " Kreirajte folder Atest")
-                Me.Close()
+                ' Mono ends a dialog closed in Load only from its running loop, so the close is posted.
+                Me.BeginInvoke(New MethodInvoker(Sub() Me.DialogResult = Windows.Forms.DialogResult.Cancel))
             Else
                 gSQL = "SELECT * FROM MagOtp WHERE Firma =" & vlngSIFRA_FIRME & " AND Magacin =" & Magacin & " AND BrojDokumenta =" & AtestBrDok & " ORDER BY RB"
                 CitajTabelu1(myTable1, gSQL, " ")
@@ -49,7 +50,7 @@ Public Class frmMagAtest
                 Next I
                 If Not Dozvola Then
                     DS.Clear()
-                    Me.Close()
+                    Me.BeginInvoke(New MethodInvoker(Sub() Me.DialogResult = Windows.Forms.DialogResult.Cancel))
                 Else
                     Dim rptDocument As New rptRobAtest
                     rptDocument.SetDataSource(DS.Tables(1))

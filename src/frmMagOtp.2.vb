@@ -279,7 +279,7 @@ Partial Public Class frmMagOtp
                     Case "T8" : frmMatVd.ShowDialog()
                     Case "T10" : frmMatKomitent.ShowDialog()
                     Case "T15" : frmMatKomitent.ShowDialog()
-                    Case "T19" : frmMatVozaca.ShowDialog()
+                    Case "T19" : SifraKupac = Val(T10.Text) : frmMatVozaca.ShowDialog()
                     Case "T20" : frmMatKonto.ShowDialog()
                     Case "T24" : frmMatArtikla.ShowDialog()
                 End Select

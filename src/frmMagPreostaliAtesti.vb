@@ -123,7 +123,7 @@ Public Class frmMagPreostaliAtesti
     End Sub
 
     Private Sub cmdKraj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdKraj.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub frmMagPreostaliAtesti_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -157,6 +157,7 @@ Partial Public Class frmMagPri
             CitajPromene()
 
             T18.Text = KontoStari
+            T19.Text = Red1("RegalnoMesto")
             strIndikator_cit = ""
             strSifra_cit = T18.Text
             KontoCit()

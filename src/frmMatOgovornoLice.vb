@@ -146,6 +146,7 @@ Public Class frmMatOgovornoLice
         If vbooZapisPostoji = False Then myTable1.Rows.Add(Red1)
 
         myAdapter.Update(myTable1)
+        vbooZapisPostoji = True
 
     End Sub
 

@@ -422,7 +422,7 @@ Public Class frmPrijava
         Godina = 0
         cnADONet1.Close()
         cnADONet1.Dispose()
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 
@@ -515,6 +515,7 @@ Public Class frmPrijava
         Next
 
         'sortiraj u opadajucem smeru
+        Me.ListBox1.Sorted = False
         redosled = 0
         For i = 0 To ListBox1.Items.Count - 1
             If (ListBox1.Items.Count - 1 - redosled) <= redosled Then Exit For

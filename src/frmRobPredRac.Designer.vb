@@ -1559,6 +1559,7 @@ Partial Class frmRobPredRac
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
 		Me.ClientSize = New System.Drawing.Size(806, 682)
+		Me.ContextMenuStrip = Me.ContextMenuStrip1
 		Me.Controls.Add(Me.T22)
 		Me.Controls.Add(Me.Label26)
 		Me.Controls.Add(Me._lbl_22)

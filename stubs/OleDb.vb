@@ -242,13 +242,35 @@ Namespace Global.System.Data.OleDb
             End Try
         End Function
 
-        ''' <summary>Writes the table's added, changed and deleted rows by the key of the selected table.</summary>
+        ''' <summary>
+        ''' Writes the table's added, changed and deleted rows by the key of the selected table. A table
+        ''' without a key gets each changed row by rowid: the first row that still holds its old values.
+        ''' </summary>
         Public Function Update(ByVal table As DataTable) As Integer
             Try
-                Return Unutrasnji.Update(table)
+                Dim a = Unutrasnji()
+                If Builder IsNot Nothing AndAlso Not ImaKljuc(a.SelectCommand) Then
+                    Dim ime = Regex.Match(SelectCommand.CommandText, "\bFROM\s+(\[[^\]]+\]|\w+)", RegexOptions.IgnoreCase).Groups(1).Value
+                    Dim novi, stari As New Collections.Generic.List(Of String)
+                    a.UpdateCommand = New SqliteCommand(SelectCommand.Connection.Sqlite)
+                    For i As Integer = 0 To table.Columns.Count - 1
+                        novi.Add("[" & table.Columns(i).ColumnName & "] = @n" & i)
+                        stari.Add("[" & table.Columns(i).ColumnName & "] IS @s" & i)
+                        a.UpdateCommand.Parameters.Add(New SqliteParameter("@n" & i) With {.SourceColumn = table.Columns(i).ColumnName})
+                        a.UpdateCommand.Parameters.Add(New SqliteParameter("@s" & i) With {.SourceColumn = table.Columns(i).ColumnName, .SourceVersion = DataRowVersion.Original})
+                    Next
+                    a.UpdateCommand.CommandText = "UPDATE " & ime & " SET " & String.Join(", ", novi) & " WHERE rowid = (SELECT rowid FROM " & ime & " WHERE " & String.Join(" AND ", stari) & " LIMIT 1)"
+                End If
+                Return a.Update(table)
             Catch ex As SqliteException
                 Throw New OleDbException(ex)
             End Try
+        End Function
+
+        Private Shared Function ImaKljuc(ByVal upit As SqliteCommand) As Boolean
+            Using r = upit.ExecuteReader(CommandBehavior.KeyInfo Or CommandBehavior.SchemaOnly)
+                Return r.GetSchemaTable.Select("IsKey = True").Length > 0
+            End Using
         End Function
     End Class
 

@@ -50,6 +50,14 @@ Public Class AlatiTests
         CType(f.DataGridView1.DataSource, DataTable).Rows(0)("Naziv") = "Ispravljena"
         f.Button1.PerformClick()
         Assert.Equal("Ispravljena", Upit(put, "SELECT Naziv FROM MatVd"))
+        ' A table without a key, two equal rows among them.
+        Izvrsi(put, "INSERT INTO GkKarticaAnal (Firma, Konto, Dug) VALUES (1, NULL, NULL); INSERT INTO GkKarticaAnal (Firma, Konto, Dug) VALUES (1, NULL, NULL); INSERT INTO GkKarticaAnal (Firma, Konto, Dug) VALUES (2, '2020', 5);")
+        f.ComboBox1.Text = "GkKarticaAnal"
+        Odgovori(DialogResult.OK)
+        f.cmdZameniNull.PerformClick()
+        Assert.Equal(" , ,2020", Upit(put, "SELECT group_concat(Konto) FROM GkKarticaAnal"))
+        Assert.Equal(5.0, Upit(put, "SELECT SUM(Dug) FROM GkKarticaAnal"))
+        Assert.Equal(0L, Upit(put, "SELECT COUNT(*) FROM GkKarticaAnal WHERE DatumNal IS NULL OR Dug IS NULL"))
         ' The file dialog: the file name typed and Open pressed, then Yes to the question.
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()

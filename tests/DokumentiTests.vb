@@ -25,15 +25,18 @@ Public Class DokumentiTests
                                     izvestaj = Viewer(s)
                                 End Sub)
                       CType(d.Controls("cmdStampa"), Button).PerformClick()
-                      Aktiviraj(d)
                       Assert.Contains("Report: rptMagOtp", izvestaj)
                       Assert.Contains("{MagOtp.Magacin}=100 and {MagOtp.BrojDokumenta}>=1 and {MagOtp.BrojDokumenta}<=7", izvestaj)
                       ' Open: the chosen document is loaded into its editor.
                       Dim urednik As frmMagOtp = Nothing
-                      UDijalogu(Sub(o) urednik = o)
+                      Dim broj As Integer
+                      UDijalogu(Sub(o)
+                                    urednik = o
+                                    broj = vBrojDokumenta
+                                End Sub)
                       GetType(DataGridView).GetMethod("OnCellEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {New DataGridViewCellEventArgs(0, 1)})
                       CType(d.Controls("cmdIspravka"), Button).PerformClick()
-                      Assert.Equal(CInt(grid.Rows(1).Cells(0).Value), vBrojDokumenta)
+                      Assert.Equal(CInt(grid.Rows(1).Cells(0).Value), broj)
                       Assert.NotNull(urednik)
                   End Sub)
         glavni.OtpremniceToolStripMenuItem.PerformClick()

@@ -155,6 +155,8 @@ Public Class MaticniTests
         Dim f = Otvori(Of frmMatOgovornoLice)()
         Upisi(f.T1, "Marko Markovic")
         Assert.Equal("Marko Markovic", Upit(put, "SELECT Opis FROM MatOdogvornoLice WHERE Firma = 1"))
+        Upisi(f.T1, "Petar Petrovic")
+        Assert.Equal("Petar Petrovic", Upit(put, "SELECT group_concat(Opis) FROM MatOdogvornoLice"))
         f.Close()
     End Sub
 End Class

@@ -35,6 +35,18 @@ Public Class OtpremnicaTests
         Return f
     End Function
 
+    <Fact>
+    Public Sub Drivers_F8OnTheDriverOpensThemForTheNotesCustomer()
+        Dim put = NovaBaza()
+        Dim f = NovaOtpremnica(put)
+        SifraKupac = 11
+        Dim kupac As String = Nothing
+        UDijalogu(Sub(d) kupac = CType(d, frmMatVozaca).T1.Text)
+        Pritisni(f.T19, Keys.F8)
+        Assert.Equal("10", kupac)
+        f.Close()
+    End Sub
+
     ''' <summary>F1 on the article lists its lots; the lot is chosen with a double-click.</summary>
     Private Sub IzaberiLot(ByVal f As frmMagOtp)
         f.T24.Text = "A"

@@ -13,8 +13,8 @@ Public Class PrijavaTests
         Dim put = NovaBaza()
         IO.File.Copy(put, IO.Path.Combine(Folder, "Magacinsko2019.mdb"))
         Dim f = Login(put)
-        Assert.Equal({"2019", Today.Year.ToString}, f.ListBox1.Items.Cast(Of String).OrderBy(Function(g) g).ToArray)
-        Assert.Equal(f.ListBox1.Items(0), f.T0.Text)
+        Assert.Equal({Today.Year.ToString, "2019"}, f.ListBox1.Items.Cast(Of String).ToArray)
+        Assert.Equal(Today.Year.ToString, f.T0.Text)
         f.Close()
     End Sub
 
@@ -31,6 +31,11 @@ Public Class PrijavaTests
         Assert.Equal("", f.T2.Text)
         Assert.False(f.T3.Enabled)
         Upisi(f.T2, "admin")
+        ' F8 opens the firms; once that dialog closes, Enter goes on in the login.
+        Dim firme As Form = Nothing
+        UDijalogu(Sub(d) firme = d)
+        Pritisni(f.T3, Keys.F8)
+        Assert.IsType(Of frmMatFirma)(firme)
         Upisi(f.T3, "1")
         Assert.Equal("Prva firma", f.lblFirma.Text)
         Upisi(f.T4, "100")
@@ -91,8 +96,12 @@ Public Class PrijavaTests
         Upisi(f.T0, Today.Year.ToString)
         Upisi(f.T1, "admin")
         Upisi(f.T2, "admin")
+        ' The login ends as a closed form, so the main window that shows it as a dialog goes on and ends.
+        Dim zatvorena As Boolean
+        AddHandler f.FormClosed, Sub() zatvorena = True
         Odgovori(DialogResult.OK)
         f.NovGodina.PerformClick()
+        Assert.True(zatvorena)
         Dim nova = IO.Path.Combine(Folder, "Magacinsko" & (Today.Year + 1) & ".mdb")
         Assert.Equal(0L, Upit(nova, "SELECT COUNT(*) FROM MagOtp"))
         Assert.Equal(0L, Upit(nova, "SELECT COUNT(*) FROM MagCene"))

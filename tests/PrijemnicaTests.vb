@@ -85,5 +85,13 @@ Public Class PrijemnicaTests
         Assert.Equal("R-100,R-100", Upit(put, "SELECT group_concat(BrojOtpremnice) FROM MagPri"))
         Assert.Equal(5.0, Lot(put, "Ulaz"))
         f.Close()
+        ' Opened from the document list, a new line goes to the document's shelf.
+        vIspravkaGrid = True : vBrojDokumenta = 1
+        Dim g As New frmMagPri
+        g.Show()
+        Aktiviraj(g)
+        Stavka(g, "1", "10")
+        Assert.Equal(6.0, Lot(put, "Ulaz"))
+        g.Close()
     End Sub
 End Class
