@@ -38,29 +38,6 @@ Public Class ObradaTests
     End Sub
 
     <Fact>
-    Public Sub Processing_ThenAStockCountLineTakesTheBookStockOfAReceiptOnlyLot()
-        Dim put = NovaBaza()
-        Prijavljen(put)
-        Izvrsi(put, "INSERT INTO MatKonto (Sifra, Naziv, IndAnal, DinDev) VALUES ('1320', 'Roba', 0, 0); INSERT INTO MatVp VALUES (1, 'Popis', '6120'); INSERT INTO MatVd VALUES (1, 'Popis', 1); " &
-                    "INSERT INTO MatArtikla VALUES (1, 'A', 'Vijak', 'kom', 1, 1, 0, 0, 0, 0, 0, ''); INSERT INTO MatTb VALUES (1, 'Opsta', 1, 0, 0, 0); " &
-                    String.Format(Kolone, "MagPri", "Kolicina, VpCena, VpVrednost", 1, "2026-01-05", 1, "10, 5, 50"))
-        Dim o = Otvori(Of frmMagObrada)()
-        o.T1.Text = "15" : o.T2.Text = "1" : o.T3.Text = "26"
-        o.cmdObradi.PerformClick()
-        o.Close()
-        vIspravkaGrid = False : vstrKORISNIK = "admin"
-        Dim f = Otvori(Of frmRobPopis)()
-        Upisi(f.T1, "100") : Upisi(f.T2, f.T2.Text) : Upisi(f.T3, "")
-        For Each v In {f.T4, f.T5, f.T6, f.T7, f.T8, f.T9}
-            Upisi(v, If(v.Text = "", "1", v.Text))
-        Next
-        Upisi(f.T10, "1320") : Upisi(f.T11, "A") : Upisi(f.T12, "12") : Upisi(f.T13, f.T13.Text)
-        Assert.Equal(10.0, Upit(put, "SELECT Izlaz FROM RobPopis"))
-        Assert.Equal(2.0, Upit(put, "SELECT Dug FROM RobPopis"))
-        f.Close()
-    End Sub
-
-    <Fact>
     Public Sub StockStatus_ForTheObjectAndKonto_ByNameWithoutZeros()
         Prijavljen(NovaBaza())
         Dim f = Otvori(Of frmMagStanjeSif)()

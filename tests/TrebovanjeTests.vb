@@ -68,13 +68,7 @@ Public Class TrebovanjeTests
         Izvrsi(put, "INSERT INTO MatArtikla VALUES (1, 'B', 'Matica', 'kom', 1, 1, 0, 0, 0, 0, 0, ''); " &
                     "INSERT INTO MagStanje (Firma, Magacin, Konto, SifArtikla, Ulaz, Izlaz, Cena) VALUES (1, 100, '1320', 'A', 10, 0, 5); " &
                     "INSERT INTO MagStanje (Firma, Magacin, Konto, SifArtikla, Ulaz, Izlaz, Cena) VALUES (1, 100, '1320', 'B', 10, 2, 7);")
-        Dim f As New frmRobPopis
-        f.Show()
-        Aktiviraj(f)
-        Upisi(f.T1, "100")
-        Upisi(f.T2, f.T2.Text)
-        Upisi(f.T3, "") : Datum(f.T4, f.T5, f.T6)
-        Upisi(f.T7, "1") : Upisi(f.T8, "1") : Upisi(f.T9, f.T9.Text) : Upisi(f.T10, "1320")
+        Dim f = Popis()
         For Each stavka In {({"A", "12"}), ({"B", "5"})}
             Upisi(f.T11, stavka(0)) : Upisi(f.T12, stavka(1)) : Upisi(f.T13, f.T13.Text)
         Next
@@ -84,4 +78,34 @@ Public Class TrebovanjeTests
         Assert.Equal({"B", "5", "8", "0", "3", "7"}, t.Rows(1).ItemArray.Select(Function(v) Convert.ToString(v)).ToArray)
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub StockCount_AfterProcessing_TakesTheBookStockOfAReceiptOnlyLot()
+        Dim put = NovaBaza()
+        Zaglavlje(put)
+        Izvrsi(put, "INSERT INTO MagPri (Firma, Magacin, BrojDokumenta, RB, DatDokumenta, Konto, Vd, Nalog, Vp, SifKomitenta, BrojDokDrugi, Sifarnik, SifArtikla, RegalnoMesto, GODINA, BROJNABAVKE, NazivTabele, DatumS, Kolicina, VpCena, VpVrednost) " &
+                    "VALUES (1, 100, 1, 1, '2026-01-05 00:00:00', '1320', 1, 0, 1, 10, '', 1, 'A', 'R1', 26, 1, 'MagPri', '2026-01-05 00:00:00', 10, 5, 50);")
+        Dim o As New frmMagObrada
+        o.Show()
+        o.T1.Text = "15" : o.T2.Text = "1" : o.T3.Text = "26"
+        o.cmdObradi.PerformClick()
+        o.Close()
+        Dim f = Popis()
+        Upisi(f.T11, "A") : Upisi(f.T12, "12") : Upisi(f.T13, f.T13.Text)
+        Assert.Equal(10.0, Upit(put, "SELECT Izlaz FROM RobPopis"))
+        Assert.Equal(2.0, Upit(put, "SELECT Dug FROM RobPopis"))
+        f.Close()
+    End Sub
+
+    ''' <summary>The stock count screen with its header entered, on konto 1320.</summary>
+    Private Function Popis() As frmRobPopis
+        Dim f As New frmRobPopis
+        f.Show()
+        Aktiviraj(f)
+        Upisi(f.T1, "100")
+        Upisi(f.T2, f.T2.Text)
+        Upisi(f.T3, "") : Datum(f.T4, f.T5, f.T6)
+        Upisi(f.T7, "1") : Upisi(f.T8, "1") : Upisi(f.T9, f.T9.Text) : Upisi(f.T10, "1320")
+        Return f
+    End Function
 End Class
