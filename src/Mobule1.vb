@@ -159,6 +159,9 @@ Module Mobule1
             cnADONet1.ConnectionString = vstrCONNECTION_STRING
             cnADONet1.Open()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Lager = False
+            Exit Sub
         End Try
         Lager = True
     End Sub
@@ -286,7 +289,7 @@ Module Mobule1
         Dim Broj As Integer
         ' Works from a name of the form T plus a number. For example, "T5" gives "T6".
         Broj = Val(Mid(StojiNaTB.Name, 2)) + 1
-        SkociNaTB.Name = "T" & Broj
+        SkociNaTB = CType(NazivForme.Controls.Find("T" & Broj, True)(0), TextBox)
         SkociNaTB.Enabled = True
         SkociNaTB.Focus()
 
@@ -462,8 +465,8 @@ Module Mobule1
     Public Sub MagCit()
         Dim MyTableMag As New DataTable
 
-        ' CLng of the text throws on non-numeric input, unlike the Val used in other lookups.
-        strSQL = "SELECT * FROM MatRac WHERE Firma  = " & CLng(Val(vlngSIFRA_FIRME)) & " And Sifra =" & CLng(strSifra_cit) & ""
+        ' Val makes non-numeric text 0, as in the other lookups.
+        strSQL = "SELECT * FROM MatRac WHERE Firma  = " & CLng(Val(vlngSIFRA_FIRME)) & " And Sifra =" & CLng(Val(strSifra_cit)) & ""
         CitajTabelu(MyTableMag, strSQL, " ")
         BrojRedova = BrojRedovaW
         If BrojRedova < 1 Then
@@ -767,6 +770,7 @@ Module Mobule1
                     MessageBox.Show("Neko u istom momentu azurira ovaj artikal kliknite na OK", "Obavestenje", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button3)
                 Else
                     MessageBox.Show(ex.Message, "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
+                    Ispravno = False
                     Exit Sub
                 End If
             Finally
@@ -802,6 +806,7 @@ Module Mobule1
                     MessageBox.Show("Neko u istom momentu azurira ovaj artikal kliknite na OK", "Obavestenje", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button3)
                 Else
                     MessageBox.Show(ex.Message, "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
+                    Ispravno = False
                     Exit Sub
                 End If
             Finally
@@ -896,7 +901,7 @@ Module Mobule1
             Gre = Gre + 1
             If Gre = 10 Then Exit Do
         Loop Until Greska = False
-        If Gre = 10 Then
+        If Gre = 10 And Greska = True Then
             MessageBox.Show("AZURIANJE CENA NE VALJA", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button3)
             Ispravno = False
         End If
@@ -945,6 +950,7 @@ Module Mobule1
         Dim sp As IO.Ports.SerialPort = My.Computer.Ports.OpenSerialPort("COM1")
         Try
             Do
+                If sp.BytesToRead = 0 Then Exit Do
                 Incoming = sp.ReadLine()
                 If Incoming Is Nothing Then
                     Exit Do
@@ -1010,7 +1016,7 @@ ByVal lpLCData As String) As Integer
                 StariFormatDatuma = GetUserLocaleInfo
             End If
         End If
-        GetUserLocaleInfo = lReturn
+        If lReturn = 0 Then GetUserLocaleInfo = ""
     End Function
     Public OkidacZaLogo As Integer
     ''' <summary>
