@@ -304,11 +304,12 @@ Partial Public Class frmRobPredRac
             Gre = Gre + 1
             If Gre = 10 Then Exit Do
         Loop While Greska = True
-        If Gre = 10 Then
+        If Greska = True Then
             If vbooIspravka = True Then
                 c = c_Stari
+            Else
+                c = c_Novi
             End If
-            c = c_Novi
             MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
             Ispravno = False
             Close()
@@ -345,6 +346,7 @@ Partial Public Class frmRobPredRac
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
                 Ispravno = False
                 Close()
+                Exit Sub
             End If
             BrojRedova = BrojRedova - 1
             ' When the last item is gone, the form goes back to entry of a new document starting
@@ -387,7 +389,7 @@ Partial Public Class frmRobPredRac
         Me.DataGridView1.FirstDisplayedScrollingRowIndex = TekuciRed
         KontoCit()
     End Sub
-    Private Sub T1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles T21.KeyPress, T23.KeyPress, T24.KeyPress, T25.KeyPress, T26.KeyPress, T27.KeyPress, T20.KeyPress, T16.KeyPress, T18.KeyPress, T17.KeyPress, T10.KeyPress, T11.KeyPress, T12.KeyPress, T13.KeyPress, T14.KeyPress, T15.KeyPress, T19.KeyPress, T8.KeyPress, T7.KeyPress, T9.KeyPress, T3.KeyPress, T4.KeyPress, T5.KeyPress, T6.KeyPress, T2.KeyPress, T1.KeyPress, T0.KeyPress
+    Private Sub T1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles T21.KeyPress, T23.KeyPress, T24.KeyPress, T25.KeyPress, T26.KeyPress, T27.KeyPress, T20.KeyPress, T16.KeyPress, T18.KeyPress, T17.KeyPress, T10.KeyPress, T11.KeyPress, T12.KeyPress, T13.KeyPress, T14.KeyPress, T15.KeyPress, T19.KeyPress, T8.KeyPress, T7.KeyPress, T9.KeyPress, T3.KeyPress, T4.KeyPress, T5.KeyPress, T6.KeyPress, T2.KeyPress, T1.KeyPress, T0.KeyPress, T22.KeyPress
         ' Backspace always passes so that editing still works in the filtered fields.
         If e.KeyChar = Chr(8) Then Exit Sub
         ' "[" is blanked in every field.
