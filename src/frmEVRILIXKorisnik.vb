@@ -26,6 +26,7 @@ Public Class frmEVRILIXKorisnik
                         'stari password
                         If StojiNaTB.Text = "" Then
                             StojiNaTB.Focus()
+                            Exit Sub
                         Else
                             If T2.Text <> Red1.Item("Lozinka") Then
                                 MsgBox("Neispravna lozinka", MsgBoxStyle.Information, "EVRILIX")
