@@ -36,6 +36,7 @@ Public Class frmFAKartica
     Private Sub Stampa(ByVal report1 As CrystalDecisions.CrystalReports.Engine.ReportDocument)
 
         ' Kept in reportG so FormClosed can dispose it.
+        If reportG IsNot Nothing AndAlso reportG IsNot report1 Then reportG.Dispose()
         reportG = report1
         Dim prevalue As CrystalDecisions.Shared.ParameterValues = New CrystalDecisions.Shared.ParameterValues
         Dim discrete As CrystalDecisions.Shared.ParameterDiscreteValue = New CrystalDecisions.Shared.ParameterDiscreteValue
