@@ -124,7 +124,7 @@ Public Class frmGridDok
             DataGridView1.Columns(0).Width = 90
             DataGridView1.Columns(1).Width = 90
             DataGridView1.Columns(2).Width = 300
-            DataGridView1.Columns(3).DefaultCellStyle.Format = "dd/MM/yyyy"
+            If TipK <> 3 Then DataGridView1.Columns(3).DefaultCellStyle.Format = "dd/MM/yyyy"
         End If
         If TipK = 2 Then
             'dnevnik
