@@ -126,7 +126,12 @@ Public Class frmIzmenaBaze
         strSQL = "SELECT  *  FROM " & ImeTabele(vTabelaP)
         Dim mySelectComand = New OleDbCommand(strSQL, cnADONet1)
         Dim myDataReader As OleDbDataReader = mySelectComand.ExecuteReader()
-        tabela_s_K = myDataReader.GetSchemaTable()
+        Try
+            tabela_s_K = myDataReader.GetSchemaTable()
+        Finally
+            myDataReader.Close()
+            mySelectComand.Dispose()
+        End Try
         BrojKolonaK = tabela_s_K.Rows.Count
 
         ReDim strvTyp(BrojKolonaK - 1)
