@@ -38,7 +38,8 @@ Public Class frmMagAtest
                     If IO.File.Exists(putAtest) Then
                         WorkingImage1 = Image.FromFile(putAtest.Replace("\", IO.Path.DirectorySeparatorChar))
                         WorkingImage1.Save(oStream, WorkingImage1.RawFormat)
-                        Dim myImageBytes1() As Byte = oStream.GetBuffer
+                        WorkingImage1.Dispose()
+                        Dim myImageBytes1() As Byte = oStream.ToArray
                         drNewRow = dtWriteTable.NewRow
                         drNewRow.Item("Sifra") = Red1.Item("SifArtikla")
                         drNewRow.Item("Slika") = myImageBytes1
