@@ -190,14 +190,18 @@ Public Class frmMagKartica
         report1.SetParameterValue("Strana", params)
         ' Single quotes are doubled so text typed into the boxes stays inside the formula's string
         ' literals; a non-numeric store code becomes 0.
-        strUslov = "{MagKartica.Firma}=" & vlngSIFRA_FIRME & "and {MagKartica.Magacin}=" & CLng(Val(T0.Text)) & " and {MagKartica.Konto}='" & Replace(T1.Text, "'", "''") & "' and {MagKartica.SifArtikla}>='" & Replace(T8.Text, "'", "''") & "' and {MagKartica.SifArtikla}<='" & Replace(T9.Text, "'", "''") & "' " & " and {MagKartica.DatDokumenta} >=#" & DatKal1 & "# And {MagKartica.DatDokumenta} <=#" & DatKal2 & "#"
+        strUslov = "{MagKartica.Firma}=" & vlngSIFRA_FIRME & " and {MagKartica.Magacin}=" & CLng(Val(T0.Text)) & " and {MagKartica.Konto}='" & Replace(T1.Text, "'", "''") & "' and {MagKartica.SifArtikla}>='" & Replace(T8.Text, "'", "''") & "' and {MagKartica.SifArtikla}<='" & Replace(T9.Text, "'", "''") & "' " & " and {MagKartica.DatDokumenta} >=#" & DatKal1 & "# And {MagKartica.DatDokumenta} <=#" & DatKal2 & "#"
 
         report1.RecordSelectionFormula = strUslov
 
         ' The first connection gets putD as both server and database, without integrated security.
         report1.DataSourceConnections.Item(0).SetConnection(putD, putD, False)
         CrystalReportViewer1.DisplayGroupTree = False
+        Dim prethodni As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         CrystalReportViewer1.ReportSource = report1
+        If prethodni IsNot Nothing AndAlso prethodni IsNot report1 Then
+            prethodni.Dispose()
+        End If
         If TipKL = 2 Then CrystalReportViewer1.Zoom(95) '--Zoom pri prikazu--
 
         Me.CrystalReportViewer1.Show()
