@@ -7,6 +7,7 @@ Public Class frmMagObrada
     Dim mytable1 As New DataTable
     Dim strSQL1 As String
     Dim x As Boolean = True
+    Dim PocetnoPostavljeno As Boolean = False
     Dim FirmaP, MagacinP, KontoP As Integer
     Dim SifArtiklaP As String
     Dim CenaP As Decimal
@@ -18,6 +19,9 @@ Public Class frmMagObrada
     Private Sub frmMagObrada_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' If the working year is earlier than the current one, the default cut-off is 31/12 of
         ' that year. Otherwise it is today. Example: vlngGODINA 23 in 2024 gives 31/12/23.
+        ' The default is set only on the first activation, so a date already typed is kept.
+        If PocetnoPostavljeno Then Exit Sub
+        PocetnoPostavljeno = True
         If vlngGODINA < Today.Year - 2000 Then
             T1.Text = 31 : T2.Text = 12 : T3.Text = vlngGODINA
         Else
@@ -60,7 +64,7 @@ Public Class frmMagObrada
     End Sub
     Private Sub cmdObradi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObradi.Click
         DatKal1 = T2.Text & "/" & T1.Text & "/" & T3.Text
-        If Not IsDate(DatKal1) Then T1.Focus() : Exit Sub
+        If Not IsDate(DatKal1) OrElse DateValue(DatKal1) > Today Then T1.Focus() : Exit Sub
         ' Kraj is the only way to close the form (ControlBox is off), so disabling it keeps the
         ' run from being interrupted.
         cmdKraj.Enabled = False : ProgressBar1.Value = 0
