@@ -26,6 +26,7 @@ Partial Public Class frmMagOtp
                         Najveca(vTabela, Magacin)
                         StojiNaTB.Name = "T2"
                         T1_Enter(StojiNaTB, e)
+                        T1.Name = "T1"
                     Case "T2"
                         If Not IsNumeric(Val(T2.Text)) Then Exit Sub
                         vbooPostoji = False
