@@ -29,7 +29,7 @@ Partial Public Class frmMagOtp
             NapuniCenu()
 
             Call IzmenaLagera("-")
-            If Ispravno = False Then Me.Close()
+            If Ispravno = False Then Me.Close() : Exit Sub
 
             c = c_Stari
             With Red1
@@ -78,7 +78,7 @@ Partial Public Class frmMagOtp
 
             ' After ten failed writes, the stock changes are reversed in the opposite order: the
             ' old header's change is added back and the new one is removed.
-            If Gre = 10 Then
+            If Gre = 10 And Greska Then
                 c = c_Stari
                 Call IzmenaLagera("+")
                 If Ispravno = False Then Me.Close()
@@ -90,6 +90,7 @@ Partial Public Class frmMagOtp
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button3)
                 Ispravno = False
                 Me.Close()
+                Exit Sub
             End If
         Next
 
