@@ -193,9 +193,10 @@ YYY:
             Exit Sub
         End Try
 
-        ' The local table is emptied only after the server copy has reached the XML file. A failed
+        ' The matching local rows are deleted only after the server copy has reached the XML file. A failed
         ' read leaves the local data as it was.
-        strSQL1 = "DELETE   FROM " & KojaTabela
+        Try
+        strSQL1 = "DELETE   FROM " & KojaTabela & Dodatak
         CitajTabelu1(myTable1, strSQL1, " ")
 
         ' Reselecting the empty local table gives myTable1 the local schema before the XML rows
@@ -208,6 +209,11 @@ YYY:
         myTable1.ReadXml(Naziv)
 
         myAdapter1.Update(myTable1)
+        Catch e As Exception
+            Greska = True
+            MsgBox("GRESKA U PRENOSU TABELE " & NazivTabele & "  " & e.Message)
+            Exit Sub
+        End Try
 
 
         Exit Sub
