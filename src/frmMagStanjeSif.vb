@@ -1,6 +1,8 @@
 Public Class frmMagStanjeSif
     Private Sub cmdPrikazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrikazi.Click
         ' reportG keeps this report so FormClosed can dispose it.
+        Dim oldRpt = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+        If oldRpt IsNot Nothing Then oldRpt.Dispose()
         Dim rptDoc As New rptMagStanje
         reportG = rptDoc
         ' Both arguments are putD, and False turns off integrated security.
@@ -8,10 +10,10 @@ Public Class frmMagStanjeSif
         Dim addSification As String = ""
         ' Val turns non-numeric T1 text into 0. With T1 "12" and T2 "1320", this adds
         ' "{MagStanje.Magacin}= 12 and {MagStanje.Konto}= '1320'".
-        strUslov = "{MagStanje.Firma}=" & vlngSIFRA_FIRME & " and {MagStanje.Magacin}= " & Val(T1.Text) & "  and {MagStanje.Konto}= '" & T2.Text & "'" & addSification
+        strUslov = "{MagStanje.Firma}=" & vlngSIFRA_FIRME & " and {MagStanje.Magacin}= " & Val(T1.Text) & "  and {MagStanje.Konto}= '" & T2.Text.Replace("'", "''") & "'" & addSification
         If T3.Text <> "" Then
             ' A non-empty T3 adds a test that its text occurs within the item name.
-            strUslov = "{MagStanje.Firma}=" & vlngSIFRA_FIRME & " and {MagStanje.Magacin}= " & Val(T1.Text) & "  and {MagStanje.Konto}= '" & T2.Text & "' AND '" & T3.Text & "' IN {MatArtikla.Naziv}"
+            strUslov = "{MagStanje.Firma}=" & vlngSIFRA_FIRME & " and {MagStanje.Magacin}= " & Val(T1.Text) & "  and {MagStanje.Konto}= '" & T2.Text.Replace("'", "''") & "' AND '" & T3.Text.Replace("'", "''") & "' IN {MatArtikla.Naziv}"
         End If
         Dim fpv2 As New CrystalDecisions.Shared.ParameterValues
         Dim dpv2 As New CrystalDecisions.Shared.ParameterDiscreteValue
