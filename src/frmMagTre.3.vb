@@ -21,7 +21,7 @@ Partial Public Class frmMagTre
                         Konto = Konto_mag : lb2.Text = strNaziv_cit
                         If booPostoji_cit Then Magacin = CInt(StojiNaTB.Text) : Skok(StojiNaTB) Else StojiNaTB.Focus()
                         Najveca(vTabela, Magacin)
-                        StojiNaTB.Name = "T2"
+                        StojiNaTB = T2
                         T1_Enter(StojiNaTB, e)
 
                     Case "T2"
@@ -303,7 +303,7 @@ Partial Public Class frmMagTre
             .Item("Sifarnik") = vlngSifarnik
             .Item("SifArtikla") = T13.Text
             .Item("Kolicina") = CDec(T14.Text)
-            .Item("Cena") = CDec(T15.Text)
+            .Item("Cena") = CDec(Val(T15.Text))
             ' BFV is the value Racun computed when Enter was pressed on T15.
             .Item("VPVrednost") = BFV
             .Item("DatumS") = Now() : .Item("Korisnik") = vstrKORISNIK
@@ -312,14 +312,14 @@ Partial Public Class frmMagTre
 
         ' Stock is changed before the row is written to the database. The loop below and the
         ' rollback at 295 depend on that order.
-        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close()
+        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
         c_Novi = c
         ' Only new lines are added to the table. In edit mode Red1 is the row already in it,
         ' changed in place.
         If Not vbooIspravka Then myTable1.Rows.Add(Red1) : BrojRedova += 1 : TekuciRed = TekuciRed + 1
         Gre = 0
-        ' The write is retried while Greska stays set, at most 10 times. Gre = 10 is the only sign
-        ' that all attempts failed.
+        ' The write is retried while Greska stays set, at most 10 times. Gre = 10 with Greska
+        ' still set is the only sign that all attempts failed.
         Do
             If Not vbooIspravka Then
                 ' Before each retry of a new document that still carries the proposed number,
@@ -333,7 +333,7 @@ Partial Public Class frmMagTre
         Loop While Greska
         ' After 10 failed writes, both stock changes are undone: in edit mode the old effect is
         ' added back, then the new one is taken off. Stock ends as it was before this save.
-        If Gre = 10 Then
+        If Gre = 10 AndAlso Greska Then
             If vbooIspravka Then c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
             c = c_Novi : IzmenaLagera("-") : If Not Ispravno Then Close()
             MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3) : Ispravno = False : Close()
