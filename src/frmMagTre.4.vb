@@ -273,20 +273,20 @@ Partial Public Class frmMagTre
             End If
             ' For every item, stock is reversed with the stored header, the row takes the new
             ' header, and stock is re-applied with the new values. Each item is booked under
-            ' KontoStari, not under its own Konto column.
+            ' its own Konto column, not under KontoStari.
             For Index As Integer = 0 To BrojRedova - 1
                 Red1 = myTable1.Rows(Index)
                 'podesavanja
                 PaziMag = Red1.Item("Magacin")
                 KojiMag = 0
-                PaziKonto = KontoStari
+                PaziKonto = Red1.Item("Konto")
                 NapuniCenu()
                 'ulaz po novoj marzi
                 IzmenaLagera("-")
                 If Not Ispravno Then
                     Me.Close()
                 End If
-                c = c_Stari
+                c_Stari = c
                 ''ispravka
                 With Red1
                     ' DateValue parses with the current culture, so the order T5/T4/T6 must match
@@ -304,7 +304,7 @@ Partial Public Class frmMagTre
                 'podesavanja
                 PaziMag = Red1.Item("Magacin")
                 KojiMag = 0
-                PaziKonto = KontoStari
+                PaziKonto = Red1.Item("Konto")
                 NapuniCenu()
                 'Ulaz po staroj MARZI
                 IzmenaLagera("+")
@@ -312,7 +312,7 @@ Partial Public Class frmMagTre
                     Me.Close()
                 End If
 
-                c = c_Novi
+                c_Novi = c
                 Gre = 0
                 Do
                     FizickiUpis(myTable1)
