@@ -27,6 +27,7 @@ Public Class frmMatArtiklaSif
     Private Sub cmdPrikazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrikazi.Click
         Dim report As New rptArtikli
         ' Kept in reportG so FormClosed can dispose it.
+        If reportG IsNot Nothing AndAlso reportG IsNot report Then reportG.Dispose()
         reportG = report
         Dim sifraili As String
         sifraili = "Naziv"
