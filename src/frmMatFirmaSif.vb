@@ -22,6 +22,7 @@ Public Class frmMatFirmaSif
     End Sub
 
     Private Sub cmdPrikazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrikazi.Click
+        Dim stariIzvor As IDisposable = TryCast(CrystalReportViewer1.ReportSource, IDisposable)
         Dim kzb As New rptFirma1
         Dim kzb2 As New rptFirma2
 
@@ -34,10 +35,13 @@ Public Class frmMatFirmaSif
         If Option1.Checked = True Then
             kzb2.RecordSelectionFormula = strUslov
             CrystalReportViewer1.ReportSource = kzb2
+            kzb.Dispose()
         Else
             kzb.RecordSelectionFormula = strUslov
             CrystalReportViewer1.ReportSource = kzb
+            kzb2.Dispose()
         End If
+        If stariIzvor IsNot Nothing Then stariIzvor.Dispose()
 
         CrystalReportViewer1.DisplayGroupTree = False
     End Sub
@@ -47,6 +51,9 @@ Public Class frmMatFirmaSif
     End Sub
 
     Private Sub frmMatFirmaSif_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Dim tekuciIzvor As IDisposable = TryCast(CrystalReportViewer1.ReportSource, IDisposable)
+        CrystalReportViewer1.ReportSource = Nothing
+        If tekuciIzvor IsNot Nothing Then tekuciIzvor.Dispose()
         CloseMinForma(Me)
         Me.Close()
         Me.Dispose()
