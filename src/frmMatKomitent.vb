@@ -72,7 +72,8 @@ Public Class frmMatKomitent
                     ' Delete works only from T2 to T4 and only for a partner that was found.
                     Case "T2", "T3", "T4"
                         If vbooZapisPostoji = True Then
-                            BrisiZapis() : BrisiFormu(0) : StojiNaTB.Enabled = False : T1.Enabled = True : T1.Focus()
+                            BrisiZapis()
+                            If vbooZapisPostoji = False Then BrisiFormu(0) : StojiNaTB.Enabled = False : T1.Enabled = True : T1.Focus()
                         Else
                             MsgBox("KOMITENT ne postoji!", MsgBoxStyle.Information, "Brisanje komitenta")
                         End If
