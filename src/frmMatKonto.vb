@@ -138,7 +138,7 @@ Public Class frmMatKonto
                 ' -- F12 - VRACA NA PRETHODNI FORM -------------------------------------------------------------
             Case Keys.F12
                 Select Case ImePolja
-                    Case "T1" To PosTex
+                    Case "T1" To PosTex, "T2" To "T9"
                         cmdKraj_Click(cmdKraj, New System.EventArgs)
                 End Select
                 '-------------------------------------------------------------------------------------------------------------------------
