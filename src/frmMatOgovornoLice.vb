@@ -77,10 +77,12 @@ Public Class frmMatOgovornoLice
                         Case "T1"
                             If vbooZapisPostoji = True Then
                                 BrisiZapis()
-                                BrisiFormu(0)
-                                StojiNaTB.Enabled = False
-                                T1.Enabled = True
-                                T1.Focus()
+                                If vbooZapisPostoji = False Then
+                                    BrisiFormu(0)
+                                    StojiNaTB.Enabled = False
+                                    T1.Enabled = True
+                                    T1.Focus()
+                                End If
                             Else
                                 MsgBox("Lice ne postoji!", MsgBoxStyle.Information, "Brisanje lica")
                             End If
