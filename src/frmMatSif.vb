@@ -18,6 +18,7 @@ Public Class frmMatSif
         Dim reportVp As rptVp
         Dim reportKonto As rptKonto
         Dim reportVd As rptVd
+        Dim prethodni As IDisposable = TryCast(CrystalReportViewer1.ReportSource, IDisposable)
         If vTabelaP = "MatRac" Then
             reportRac = New rptRac
             ' reportG keeps this report so FormClosed can dispose it. Each click replaces it with
@@ -49,6 +50,9 @@ Public Class frmMatSif
             reportG = reportVd
             reportVd.DataSourceConnections.Item(0).SetConnection(putD, putD, False)
             CrystalReportViewer1.ReportSource = reportVd
+        End If
+        If prethodni IsNot Nothing AndAlso prethodni IsNot CrystalReportViewer1.ReportSource Then
+            prethodni.Dispose()
         End If
         CrystalReportViewer1.DisplayGroupTree = False
     End Sub
