@@ -13,7 +13,7 @@ Public Class frmPrijava
 
     'MAGANJE BUG-a PRI REGIONALNIM POSTAVKAMA
     Private Declare Function LoadKeyboardLayout Lib "user32" Alias _
-      "LoadKeyboardLayoutA" (ByVal pwszKLID As String, ByVal flags As Long) As Long
+      "LoadKeyboardLayoutA" (ByVal pwszKLID As String, ByVal flags As Integer) As IntPtr
 
     Private Sub frmPrijava_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ChangeSystemShortDateFormat()
@@ -486,6 +486,7 @@ Public Class frmPrijava
         reader = New System.IO.StreamReader(strip)
 
         strDIR = reader.ReadLine
+        reader.Close()
         Me.TSPut.Text = strDIR
         pext = ".mdb"
         ptablename = IO.Path.DirectorySeparatorChar & "Magacinsko"
@@ -525,7 +526,7 @@ Public Class frmPrijava
             redosled = redosled + 1
         Next
 
-        T0.Text = ListBox1.Items(0)
+        If ListBox1.Items.Count > 0 Then T0.Text = ListBox1.Items(0)
 
     End Sub
 

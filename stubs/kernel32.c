@@ -40,4 +40,4 @@ int SetLocaleInfoA(int lcid, int type, const char *data) {
     return 1;
 }
 
-long LoadKeyboardLayoutA(const char *klid, long flags) { return klid ? strtol(klid, NULL, 16) : 0; }
+long LoadKeyboardLayoutA(const char *klid, unsigned int flags) { return klid ? strtol(klid, NULL, 16) : 0; }
