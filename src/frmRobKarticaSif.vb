@@ -225,10 +225,14 @@ Public Class frmRobKarticaSif
 
         ' Single quotes are doubled in text fields; the location goes through CLng(Val()), so
         ' non-numeric input becomes 0.
-        strUslov = "{RobKartica.Firma}=" & vlngSIFRA_FIRME & "and {RobKartica.Magacin}=" & CLng(Val(Me.T0.Text)) & " and {RobKartica.Konto}='" & Replace(Me.T1.Text, "'", "''") & "' and {RobKartica.SifArtikla}>='" & Replace(Me.T8.Text, "'", "''") & "' and {RobKartica.SifArtikla}<='" & Replace(Me.T9.Text, "'", "''") & "'  and {RobKartica.DatDokumenta} >=#" & DatKal1 & "# And {RobKartica.DatDokumenta} <=#" & DatKal2 & "#"
+        strUslov = "{RobKartica.Firma}=" & vlngSIFRA_FIRME & " and {RobKartica.Magacin}=" & CLng(Val(Me.T0.Text)) & " and {RobKartica.Konto}='" & Replace(Me.T1.Text, "'", "''") & "' and {RobKartica.SifArtikla}>='" & Replace(Me.T8.Text, "'", "''") & "' and {RobKartica.SifArtikla}<='" & Replace(Me.T9.Text, "'", "''") & "'  and {RobKartica.DatDokumenta} >=#" & DatKal1 & "# And {RobKartica.DatDokumenta} <=#" & DatKal2 & "#"
 
         myReport.RecordSelectionFormula = strUslov
+        Dim staraKartica As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Me.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
         Me.CrystalReportViewer1.ReportSource = myReport
+        If staraKartica IsNot Nothing Then
+            staraKartica.Dispose()
+        End If
         Me.CrystalReportViewer1.DisplayGroupTree = False
     End Sub
 
