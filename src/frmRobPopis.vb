@@ -136,6 +136,7 @@ Public Class frmRobPopis
                         IznosP1 = 0 : IznosP2 = 0 : IznosP3 = 0 : IznosP4 = 0
                         ' Tax amounts are split only for MP; every other kind saves the four
                         ' amounts as the zeros set just above.
+                        VpVrednost = Math.Round(Val(T12.Text) * Val(T13.Text), 2, MidpointRounding.AwayFromZero)
                         If vRacInd1 = "MP" Then Provera()
                         UPISI()
                     Case Else : Skok(StojiNaTB)
@@ -550,6 +551,7 @@ Public Class frmRobPopis
             Red1 = myTable1.Rows(q)
             With Red1
                 DatKal1 = T5.Text & "/" & T4.Text & "/" & T6.Text
+                If Not IsDate(DatKal1) Then Exit Sub
                 .Item("DatDokumenta") = DateValue(DatKal1)
                 .Item("BrojDokDrugi") = Val(T3.Text)
                 .Item("Vd") = Val(T8.Text)
