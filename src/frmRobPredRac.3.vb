@@ -28,12 +28,13 @@ Partial Public Class frmRobPredRac
                         If booPostoji_cit = True Then
                             Magacin = StojiNaTB.Text
                             Skok(StojiNaTB)
+                            Najveca(vTabela, Magacin)
                         Else
                             StojiNaTB.Focus()
                         End If
-                        Najveca(vTabela, Magacin)
                         StojiNaTB.Name = "T2"
                         T1_Enter(StojiNaTB, e)
+                        T1.Name = "T1"
 
                     Case "T2"
                         If IsNumeric((Val(T1.Text))) = False Then Exit Sub
