@@ -53,14 +53,15 @@ Partial Public Class frmRobPredRac
                 Gre = Gre + 1
                 If Gre = 10 Then Exit Do
             Loop While Greska
-            ' Reaching 10 means the last attempt still failed. The user is told and the form
+            ' Reaching 10 with Greska still set means the last attempt failed. The user is told and the form
             ' closes.
-            If Gre = 10 Then
+            If Gre = 10 And Greska Then
                 c = c_Stari
                 c = c_Novi
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
                 Ispravno = False
                 Me.Close()
+                Exit Sub
             End If
         Next
 
