@@ -341,7 +341,7 @@ Partial Public Class frmRobPredRac
                 Gre = Gre + 1
                 If Gre = 10 Then Exit Do
             Loop While Greska = True
-            If Gre = 10 Then
+            If Gre = 10 And Greska Then
                 c = c_Stari
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
                 Ispravno = False

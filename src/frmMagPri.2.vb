@@ -422,7 +422,7 @@ Partial Public Class frmMagPri
             Gre += 1 : If Gre = 10 Then Exit Do
         Loop While Greska
         ' After 10 failed writes both stock changes are undone.
-        If Gre = 10 Then
+        If Gre = 10 And Greska Then
             If vbooIspravka Then c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
             c = c_Novi : IzmenaLagera("-") : If Not Ispravno Then Close()
             MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3) : Ispravno = False : Close()
@@ -446,7 +446,7 @@ Partial Public Class frmMagPri
                 Gre += 1 : If Gre = 10 Then Exit Do
             Loop While Greska
 
-            If Gre = 10 Then
+            If Gre = 10 And Greska Then
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
                 Ispravno = False : Close()
@@ -588,7 +588,7 @@ Partial Public Class frmMagPri
                 FizickiUpis(myTable1) : If Not Ispravno Then Close()
                 Gre += 1 : If Gre = 10 Then Exit Do
             Loop While Greska
-            If Gre = 10 Then
+            If Gre = 10 And Greska Then
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 c = c_Novi : IzmenaLagera("-") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button3)

@@ -31,7 +31,7 @@ Partial Public Class frmMagTre
             'upis promena 
             Gre = 0
             ' The whole table is saved again while Greska stays set, at most ten times. Gre = 10
-            ' is taken to mean the write did not go through.
+            ' with Greska still set is taken to mean the write did not go through.
             Do
                 FizickiUpis(myTable1)
                 If Not Ispravno Then
@@ -41,7 +41,7 @@ Partial Public Class frmMagTre
                 If Gre = 10 Then Exit Do
             Loop While Greska
 
-            If Gre = 10 Then
+            If Gre = 10 And Greska Then
                 ' Restores the structure and re-applies the stock the item had before, so stock
                 ' and the stored item stay in step.
                 c = c_Stari
@@ -325,7 +325,7 @@ Partial Public Class frmMagTre
 
                 ' Undoes both stock changes in reverse order, "+" for the old values and then "-"
                 ' for the new ones, so stock returns to where it was before this row.
-                If Gre = 10 Then
+                If Gre = 10 And Greska Then
 
                     c = c_Stari
 
