@@ -204,7 +204,7 @@ Partial Public Class frmMagOst
 
         If vbooIspravka Then
             ' The line as it was is reversed in its lot before it is overwritten.
-            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close()
+            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
         End If
 
@@ -233,7 +233,7 @@ Partial Public Class frmMagOst
             .Item("NazivTabele") = vTabela
         End With
 
-        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close()
+        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
         c_Novi = c
         If Not vbooIspravka Then myTable1.Rows.Add(Red1) : BrojRedova += 1 : TekuciRed = TekuciRed + 1
         Gre = 0
@@ -258,7 +258,7 @@ Partial Public Class frmMagOst
         If vbooIspravka And vbooPostoji Then
             ' The line is reversed in its lot while Red1 still holds it.
             PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("-") : If Not Ispravno Then Close()
+            IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
 
             Red1.Delete()
@@ -272,7 +272,7 @@ Partial Public Class frmMagOst
             If Gre = 10 And Greska Then
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
-                Ispravno = False : Close()
+                Ispravno = False : Close() : Exit Sub
             End If
 
             BrojRedova -= 1
@@ -385,7 +385,7 @@ Partial Public Class frmMagOst
         For inde As Integer = 0 To BrojRedova - 1
             Red1 = myTable1.Rows(inde)
             PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("-") : If Not Ispravno Then Close()
+            IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
             DatKal1 = T5.Text & "/" & T4.Text & "/" & T6.Text
             Red1("DatDokumenta") = DateValue(DatKal1)
@@ -396,7 +396,7 @@ Partial Public Class frmMagOst
             Red1("SifKomitenta") = Val(T10.Text)
             Red1("IndPor") = Val(T11.Text)
             PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("+") : If Not Ispravno Then Close()
+            IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
             c_Novi = c
             Gre = 0
             Do
@@ -407,7 +407,7 @@ Partial Public Class frmMagOst
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 c = c_Novi : IzmenaLagera("-") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button3)
-                Ispravno = False : Close()
+                Ispravno = False : Close() : Exit Sub
             End If
         Next
         NalogGrid()

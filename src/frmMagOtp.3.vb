@@ -63,7 +63,7 @@ Partial Public Class frmMagOtp
             NapuniCenu()
 
             Call IzmenaLagera("+")
-            If Ispravno = False Then Me.Close()
+            If Ispravno = False Then Me.Close() : Exit Sub
 
             c = c_Novi
             ' Gre counts write attempts for this row. The loop repeats while Greska is set and

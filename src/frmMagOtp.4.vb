@@ -130,7 +130,7 @@ Partial Public Class frmMagOtp
         If vbooIspravka Then
             ' The line as it was is taken out of stock under its stored konto before it is
             ' overwritten; c_Stari keeps it for the rollback.
-            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close()
+            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
         End If
 
@@ -167,7 +167,7 @@ Partial Public Class frmMagOtp
         End With
 
         ' The line goes out of its lot before the row is written.
-        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close()
+        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
         c_Novi = c
         If Not vbooIspravka Then myTable1.Rows.Add(Red1) : BrojRedova += 1 : TekuciRed = TekuciRed + 1
         Gre = 0
@@ -195,7 +195,7 @@ Partial Public Class frmMagOtp
         If vbooIspravka And vbooPostoji Then
             ' The stock of the line is reversed while Red1 still holds it.
             PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("-") : If Not Ispravno Then Close()
+            IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
 
             Red1.Delete()
@@ -209,7 +209,7 @@ Partial Public Class frmMagOtp
             If Gre = 10 And Greska Then
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
-                Ispravno = False : Close()
+                Ispravno = False : Close() : Exit Sub
             End If
 
             ' With the last line gone the form goes back to a new document.

@@ -377,7 +377,7 @@ Partial Public Class frmMagPri
         If vbooIspravka Then
             ' The line as it was leaves its lot before it is overwritten; c_Stari keeps it for the
             ' rollback.
-            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close()
+            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
         End If
 
@@ -410,7 +410,7 @@ Partial Public Class frmMagPri
             .Item("NazivTabele") = vTabela
         End With
 
-        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close()
+        PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = Konto : NapuniCenu() : IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
         c_Novi = c
         If Not vbooIspravka Then myTable1.Rows.Add(Red1) : BrojRedova += 1 : TekuciRed = TekuciRed + 1
         Gre = 0
@@ -435,7 +435,7 @@ Partial Public Class frmMagPri
         If vbooIspravka And vbooPostoji Then
             ' The line leaves its lot while Red1 still holds it.
             PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("-") : If Not Ispravno Then Close()
+            IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
 
             Red1.Delete()
@@ -449,7 +449,7 @@ Partial Public Class frmMagPri
             If Gre = 10 And Greska Then
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
-                Ispravno = False : Close()
+                Ispravno = False : Close() : Exit Sub
             End If
 
             BrojRedova -= 1
@@ -565,7 +565,7 @@ Partial Public Class frmMagPri
         For inde As Integer = 0 To BrojRedova - 1
             Red1 = myTable1.Rows(inde)
             PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("-") : If Not Ispravno Then Close()
+            IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
             DatKal1 = T5.Text & "/" & T4.Text & "/" & T6.Text
             DatKal2 = T13.Text & "/" & T12.Text & "/" & T14.Text
@@ -581,7 +581,7 @@ Partial Public Class frmMagPri
             Red1("Napomena") = T16.Text & ""
             Red1("IndCene") = Val(T17.Text)
             PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
-            IzmenaLagera("+") : If Not Ispravno Then Close()
+            IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
             c_Novi = c
             Gre = 0
             Do
@@ -592,7 +592,7 @@ Partial Public Class frmMagPri
                 c = c_Stari : IzmenaLagera("+") : If Not Ispravno Then Close()
                 c = c_Novi : IzmenaLagera("-") : If Not Ispravno Then Close()
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button3)
-                Ispravno = False : Close()
+                Ispravno = False : Close() : Exit Sub
             End If
         Next
         NalogGrid()

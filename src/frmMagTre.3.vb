@@ -282,7 +282,7 @@ Partial Public Class frmMagTre
             ' In edit mode the stock effect of the line as it was (old account from KontoStari) is
             ' taken off before the row is overwritten below. The new values are added back at 282.
             ' c is kept in c_Stari so the old effect can be restored if the write fails.
-            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close()
+            PaziMag = Val(T1.Text) : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu() : IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
         End If
 

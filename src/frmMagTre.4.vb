@@ -20,6 +20,7 @@ Partial Public Class frmMagTre
             IzmenaLagera("-")
             If Not Ispravno Then
                 Me.Close()
+                Exit Sub
             End If
             ' The reversed price structure is kept so the "-" can be undone with "+" if the save
             ' below cannot be completed.
@@ -53,6 +54,7 @@ Partial Public Class frmMagTre
                 MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
                 Ispravno = False
                 Me.Close()
+                Exit Sub
             End If
 
             ' When the last item is deleted, the form goes back to entering a new document with
@@ -285,6 +287,7 @@ Partial Public Class frmMagTre
                 IzmenaLagera("-")
                 If Not Ispravno Then
                     Me.Close()
+                    Exit Sub
                 End If
                 c_Stari = c
                 ''ispravka
@@ -310,6 +313,7 @@ Partial Public Class frmMagTre
                 IzmenaLagera("+")
                 If Not Ispravno Then
                     Me.Close()
+                    Exit Sub
                 End If
 
                 c_Novi = c
@@ -344,6 +348,7 @@ Partial Public Class frmMagTre
                     MessageBox.Show("Ne moze upis promena", "GRESKA", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button3)
                     Ispravno = False
                     Me.Close()
+                    Exit Sub
                 End If
 
 
