@@ -384,7 +384,7 @@ Partial Public Class frmMagOst
         If Not vbooPostoji Or Not vbooIspravka Then Exit Sub
         For inde As Integer = 0 To BrojRedova - 1
             Red1 = myTable1.Rows(inde)
-            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
+            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = Red1("Konto") : NapuniCenu()
             IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
             DatKal1 = T5.Text & "/" & T4.Text & "/" & T6.Text
@@ -395,7 +395,7 @@ Partial Public Class frmMagOst
             Red1("Vp") = Val(T7.Text)
             Red1("SifKomitenta") = Val(T10.Text)
             Red1("IndPor") = Val(T11.Text)
-            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
+            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = Red1("Konto") : NapuniCenu()
             IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
             c_Novi = c
             Gre = 0

@@ -25,7 +25,7 @@ Partial Public Class frmMagOtp
             Red1 = myTable1.Rows(inde)
             PaziMag = Red1("Magacin")
             KojiMag = 0
-            PaziKonto = KontoStari
+            PaziKonto = Red1("Konto")
             NapuniCenu()
 
             Call IzmenaLagera("-")
@@ -54,12 +54,12 @@ Partial Public Class frmMagOtp
                 Red1("IndPor") = Val(T19.Text)
             End With
 
-            ' The same warehouse and KontoStari are set again before NapuniCenu. This way the
+            ' The same warehouse and the line's own Konto are set again before NapuniCenu. This way the
             ' add-back is prepared from the same inputs as the removal, even though the header
             ' fields have changed.
             PaziMag = Red1("Magacin")
             KojiMag = 0
-            PaziKonto = KontoStari
+            PaziKonto = Red1("Konto")
             NapuniCenu()
 
             Call IzmenaLagera("+")

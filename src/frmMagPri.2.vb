@@ -564,7 +564,7 @@ Partial Public Class frmMagPri
         If Not vbooPostoji Or Not vbooIspravka Then Exit Sub
         For inde As Integer = 0 To BrojRedova - 1
             Red1 = myTable1.Rows(inde)
-            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
+            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = Red1("Konto") : NapuniCenu()
             IzmenaLagera("-") : If Not Ispravno Then Close() : Exit Sub
             c_Stari = c
             DatKal1 = T5.Text & "/" & T4.Text & "/" & T6.Text
@@ -580,7 +580,7 @@ Partial Public Class frmMagPri
             Red1("Iznos") = Val(T15.Text)
             Red1("Napomena") = T16.Text & ""
             Red1("IndCene") = Val(T17.Text)
-            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = KontoStari : NapuniCenu()
+            PaziMag = Red1("Magacin") : KojiMag = 0 : PaziKonto = Red1("Konto") : NapuniCenu()
             IzmenaLagera("+") : If Not Ispravno Then Close() : Exit Sub
             c_Novi = c
             Gre = 0
