@@ -54,6 +54,7 @@ Public Class frmMatArtikla
                 If ImePolja <> "T1" Then
                     If vbooZapisPostoji Then
                         BrisiZapis()
+                        If vbooZapisPostoji Then Exit Sub
                         BrisiFormu(0)
                         StojiNaTB.Enabled = False
                         T1.Enabled = True

@@ -124,6 +124,7 @@ Public Class frmMatKonto
                     Case Is = "T2", "T3", "T4"
                         If vbooZapisPostoji Then
                             Call BrisiZapis()
+                            If vbooZapisPostoji Then Exit Sub
                             Call BrisiFormu1()
                             StojiNaKB.Enabled = False
                             T1.Text = ""

@@ -52,6 +52,7 @@ Public Class frmMatRac
                 If ImePolja <> "T1" Then
                     If vbooZapisPostoji Then
                         BrisiZapis()
+                        If vbooZapisPostoji Then Exit Sub
                         BrisiFormu(0)
                         StojiNaTB.Enabled = False
                         T1.Enabled = True

@@ -75,6 +75,7 @@ Public Class frmMatVd
                         ' Delete works only on a record that was found by its code.
                         If vbooZapisPostoji Then
                             Call BrisiZapis()
+                            If vbooZapisPostoji Then Exit Sub
                             BrisiFormu(0)
                             StojiNaTB.Enabled = False
                             T1.Enabled = True

@@ -55,6 +55,7 @@ Public Class frmMatVozaca
                 If ImePolja <> "T1" And ImePolja <> "T2" Then
                     If vbooZapisPostoji Then
                         BrisiZapis()
+                        If vbooZapisPostoji Then Exit Sub
                         BrisiFormu(1)
                         StojiNaTB.Enabled = False
                         T2.Enabled = True
