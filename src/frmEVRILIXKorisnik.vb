@@ -112,7 +112,7 @@ Public Class frmEVRILIXKorisnik
                 'F12
                 ImeTextBox = ImePolja
                 Select Case ImeTextBox
-                    Case "T1" To PosTex
+                    Case "T1" To PosTex, "T2" To "T9"
                         cmdKraj_Click(cmdKraj, New System.EventArgs())
                 End Select
         End Select

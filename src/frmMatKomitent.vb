@@ -80,7 +80,7 @@ Public Class frmMatKomitent
                 End Select
             Case Keys.F12
                 Select Case ImePolja
-                    Case "T1" To PosTex : cmdKraj_Click(cmdKraj, New System.EventArgs)
+                    Case "T1" To PosTex, "T2" To "T9" : cmdKraj_Click(cmdKraj, New System.EventArgs)
                 End Select
         End Select
     End Sub
