@@ -18,14 +18,14 @@ Public Class frmFAKartica
                 If Len(T1.Text) <> 0 Then
                     ' Quotes in the account are doubled for the formula; a non-numeric partner
                     ' code becomes 0 through Val.
-                    strUslov = "{GkKarticaAnal.Firma}=" & vlngSIFRA_FIRME & "and {GkKarticaAnal.Konto}=  '" & Replace(T1.Text, "'", "''") & "'  and {GkKarticaAnal.SifAnal}=" & CLng(Val(T2.Text)) & ""
+                    strUslov = "{GkKarticaAnal.Firma}=" & vlngSIFRA_FIRME & " and {GkKarticaAnal.Konto}=  '" & Replace(T1.Text, "'", "''") & "'  and {GkKarticaAnal.SifAnal}=" & CLng(Val(T2.Text)) & ""
                 Else : strUslov = "{GkKarticaAnal.Firma}=" & vlngSIFRA_FIRME & "  and {GkKarticaAnal.SifAnal}=" & CLng(Val(T2.Text)) & ""
                 End If
                 Stampa(report)
             Else
                 ' All partners from the entered code upward; the account is always part of the
                 ' filter here, even when empty.
-                strUslov = "{GkKarticaAnal.Firma}=" & vlngSIFRA_FIRME & "and {GkKarticaAnal.Konto}= '" & Replace(T1.Text, "'", "''") & "' and {GkKarticaAnal.SifAnal}>=" & CLng(Val(T2.Text)) & ""
+                strUslov = "{GkKarticaAnal.Firma}=" & vlngSIFRA_FIRME & " and {GkKarticaAnal.Konto}= '" & Replace(T1.Text, "'", "''") & "' and {GkKarticaAnal.SifAnal}>=" & CLng(Val(T2.Text)) & ""
 
                 Stampa(report)
             End If

@@ -30,7 +30,7 @@ Public Class frmMatFirmaSif
         kzb2.DataSourceConnections.Item(0).SetConnection(putD, putD, False)
         ' Val turns empty or non-numeric text into 0, so a blank "from" code starts the range at
         ' 0.
-        strUslov = "{MatFirma.Sifra}>=" & Val(T1.Text) & "and {MatFirma.Sifra}<=" & Val(T2.Text)
+        strUslov = "{MatFirma.Sifra}>=" & Val(T1.Text) & " and {MatFirma.Sifra}<=" & Val(T2.Text)
         ' Option1 sorts by name and shows rptFirma2; Option2 sorts by code and shows rptFirma1.
         If Option1.Checked = True Then
             kzb2.RecordSelectionFormula = strUslov

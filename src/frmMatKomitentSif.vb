@@ -24,7 +24,7 @@ Public Class frmMatKomitentSif
     Private Sub cmdPrikazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrikazi.Click
         Dim stari As IDisposable = rptTekuci
         ' The range includes both ends, and Val turns blank or non-numeric text into 0.
-        strUslov = "{MatKomitent.Sifra}>=" & Val(T1.Text) & "and {MatKomitent.Sifra}<=" & Val(T2.Text)
+        strUslov = "{MatKomitent.Sifra}>=" & Val(T1.Text) & " and {MatKomitent.Sifra}<=" & Val(T2.Text)
         ' Sorting by name (Option1) uses rptKomit2, and sorting by code uses rptKomit1.
         If Option1.Checked = True Then
             Dim rpt2 As New rptKomit2

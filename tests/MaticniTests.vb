@@ -39,7 +39,7 @@ Public Class MaticniTests
         Pomoc.Izvrsi(put, "INSERT INTO MatFirma VALUES (3, 'F', 'M', '1', 'DA', 1, ' '); INSERT INTO MatFirma VALUES (9, 'G', 'M', '1', 'DA', 1, ' ')")
         Dim s = Otvori(Of frmMatFirmaSif)()
         s.cmdPrikazi.PerformClick()
-        Assert.Contains("{MatFirma.Sifra}>=3and {MatFirma.Sifra}<=9", Viewer(s))
+        Assert.Contains("{MatFirma.Sifra}>=3 and {MatFirma.Sifra}<=9", Viewer(s))
         s.Close()
     End Sub
 
