@@ -98,6 +98,8 @@ Public Class AlatiTests
         Dim server = IO.Path.Combine(disk, "S", "EVRILIX", "EVRILIX" & Today.Year & ".mdb")
         IO.File.Copy(put, server)
         Izvrsi(server, "DELETE FROM MatKomitent; INSERT INTO MatKomitent (Sifra, Naziv, Mesto) VALUES (2, 'Sa servera', 'Nis'); INSERT INTO RobKartica (Firma, Magacin, SifArtikla) VALUES (1, 100, 'A'); INSERT INTO RobKartica (Firma, Magacin, SifArtikla) VALUES (1, 200, 'B');")
+        ' A local card of another object stays: only the object's own cards are replaced.
+        Izvrsi(put, "INSERT INTO RobKartica (Firma, Magacin, SifArtikla) VALUES (1, 200, 'L')")
         Environment.SetEnvironmentVariable("MAGACINSKO_DISKOVI", disk)
         Godina = Today.Year
         Dim f = Otvori(Of frmMagPrenosSaServera1)()
@@ -110,7 +112,7 @@ Public Class AlatiTests
         Odgovori(DialogResult.OK)
         f.cmdPrenesi.PerformClick()
         Assert.Equal("Sa servera", Upit(put, "SELECT group_concat(Naziv) FROM MatKomitent"))
-        Assert.Equal("A", Upit(put, "SELECT group_concat(SifArtikla) FROM RobKartica"))
+        Assert.Equal("L,A", Upit(put, "SELECT group_concat(SifArtikla) FROM RobKartica"))
         Assert.Equal("Prenos ZAVRSEN", f.Label1.Text)
         f.Close()
     End Sub

@@ -31,6 +31,7 @@ Public Class MaticniTests
         Odgovori(DialogResult.No)
         Pritisni(f.T2, Keys.F11)
         Assert.Equal(1L, Upit(put, "SELECT COUNT(*) FROM MatFirma"))
+        Assert.Equal("Druga", f.T2.Text)
         Upisi(f.T1, "1")
         Odgovori(DialogResult.Yes)
         Pritisni(f.T2, Keys.F11)

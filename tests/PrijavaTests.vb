@@ -77,6 +77,9 @@ Public Class PrijavaTests
         Dim pitanje = Odgovori(DialogResult.Yes)
         Upisi(k.T1, "pera")
         Assert.Contains("Yes No", pitanje())
+        ' An empty old password does not open the new one.
+        Upisi(k.T2, "")
+        Assert.False(k.T3.Enabled)
         Upisi(k.T2, "tajna")
         Upisi(k.T3, "nova")
         Upisi(k.T4, "nova")

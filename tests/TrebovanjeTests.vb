@@ -36,6 +36,14 @@ Public Class TrebovanjeTests
                   End Sub)
         f.cmdStampa.PerformClick()
         Assert.Contains("Report: rptMagTre", izvestaj)
+        ' Header correction with lines on two accounts books each line on its own account.
+        Izvrsi(put, "INSERT INTO MatKonto (Sifra, Naziv, IndAnal, DinDev) VALUES ('1310', 'Materijal', 0, 0); INSERT INTO MatArtikla VALUES (1, 'B', 'Matica', 'kom', 1, 1, 0, 0, 0, 0, 0, '');")
+        Upisi(f.T12, "1310") : Upisi(f.T13, "B") : Upisi(f.T14, "2") : Upisi(f.T15, "10") : Upisi(f.T16, f.T16.Text)
+        Pritisni(f.T13, Keys.F6)
+        f.T10.Text = "ispravljeno"
+        f.cmdIspravkaZaglavlja.PerformClick()
+        Assert.Equal("ispravljeno ,ispravljeno ", Upit(put, "SELECT group_concat(Napomena) FROM MagTre"))
+        Assert.Equal("1320 A 3,1310 B 2", Upit(put, "SELECT group_concat(Konto || ' ' || SifArtikla || ' ' || CAST(Izlaz - Ulaz AS INTEGER)) FROM MagCene"))
         f.Close()
     End Sub
 
@@ -76,6 +84,8 @@ Public Class TrebovanjeTests
         CitajTabelu(t, "SELECT SifArtikla, Ulaz, Izlaz, Dug, Pot, Cena FROM RobPopis ORDER BY RB", " ")
         Assert.Equal({"A", "12", "10", "2", "0", "5"}, t.Rows(0).ItemArray.Select(Function(v) Convert.ToString(v)).ToArray)
         Assert.Equal({"B", "5", "8", "0", "3", "7"}, t.Rows(1).ItemArray.Select(Function(v) Convert.ToString(v)).ToArray)
+        ' A VP object's line keeps its value, counted quantity times price.
+        Assert.Equal(60.0, Upit(put, "SELECT BrutoVrednost FROM RobPopis WHERE SifArtikla = 'A'"))
         f.Close()
     End Sub
 
