@@ -16,7 +16,7 @@ Partial Public Class frmMagTre
     Public WithEvents Label12 As System.Windows.Forms.Label
     Public WithEvents Label5 As System.Windows.Forms.Label
 
-    Private Sub frmMagOtp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMagTre_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The first activation focuses the warehouse field.
         vintIndexTB = Me.T1
@@ -41,7 +41,7 @@ Partial Public Class frmMagTre
 
     End Sub
 
-    Private Sub frmMagOtp_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub frmMagTre_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         ' These shared values are set on every activation, so whichever form was activated last
         ' owns them.
