@@ -1,4 +1,4 @@
-''' <summary>Remaining certificates, database maintenance and copying from the server (jobs 30-32).</summary>
+''' <summary>Remaining certificates, database maintenance and copying from the server.</summary>
 Public Class AlatiTests
 
     Private Function Otvori(Of T As {Form, New})() As T

@@ -1,4 +1,4 @@
-''' <summary>Document lists and printing (job 22).</summary>
+''' <summary>Document lists and printing.</summary>
 Public Class DokumentiTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Master data (jobs 6-14): each screen adds, changes and deletes its records; the lists print.</summary>
+''' <summary>Master data: each screen adds, changes and deletes its records; the lists print.</summary>
 Public Class MaticniTests
 
     Private Function Otvori(Of T As {Form, New})() As T

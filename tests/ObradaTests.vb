@@ -1,4 +1,4 @@
-''' <summary>Stock processing and the stock and card reports (jobs 23-29).</summary>
+''' <summary>Stock processing and the stock and card reports.</summary>
 Public Class ObradaTests
 
     Private Function Otvori(Of T As {Form, New})() As T

@@ -1,4 +1,4 @@
-''' <summary>Other movements (job 19): a line changes its lot by its in, out, debit and credit.</summary>
+''' <summary>Other movements: a line changes its lot by its in, out, debit and credit.</summary>
 Public Class OstaleTests
 
     Private Function Lot(ByVal put As String, ByVal kolona As String) As Object

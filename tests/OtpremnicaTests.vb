@@ -1,4 +1,4 @@
-''' <summary>Dispatch notes (jobs 16 and 17): lines taken out of the chosen lot, corrected, deleted, printed.</summary>
+''' <summary>Dispatch notes: lines taken out of the chosen lot, corrected, deleted, printed.</summary>
 Public Class OtpremnicaTests
 
     Private Function Lot(ByVal put As String, ByVal kolona As String) As Object

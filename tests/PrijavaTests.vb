@@ -1,4 +1,4 @@
-''' <summary>Start, log in, users, next year and repair (jobs 1-5).</summary>
+''' <summary>Start, log in, users, next year and repair.</summary>
 Public Class PrijavaTests
 
     Private Function Login(ByVal put As String) As frmPrijava

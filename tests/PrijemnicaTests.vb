@@ -1,4 +1,4 @@
-''' <summary>Receipts (job 15): each line adds to the lot it names and sets the lot's price; corrections and deletions reverse it.</summary>
+''' <summary>Receipts: each line adds to the lot it names and sets the lot's price; corrections and deletions reverse it.</summary>
 Public Class PrijemnicaTests
 
     Private Function Lot(ByVal put As String, ByVal kolona As String) As Object

@@ -1,4 +1,4 @@
-''' <summary>Requisitions, pro-forma invoices and stock counts (jobs 18, 20, 21).</summary>
+''' <summary>Requisitions, pro-forma invoices and stock counts.</summary>
 Public Class TrebovanjeTests
 
     Private Sub Zaglavlje(ByVal put As String)
