@@ -60,7 +60,7 @@ Public Class frmMatArtikla
                         T1.Enabled = True
                         T1.Focus()
                     Else
-                        MsgBox("Artikal ne postoji!", 64, "Brisanje")
+                        MsgBox("Artikal ne postoji!", MsgBoxStyle.Information, "Brisanje")
                     End If
                 End If
             Case Keys.F12
@@ -112,7 +112,7 @@ Public Class frmMatArtikla
     End Sub
 
     Private Sub BrisiZapis()
-        If MsgBox("Da li ste sigurni ?", 308, "Brisanje") = 7 Then Exit Sub
+        If MsgBox("Da li ste sigurni ?", 308, "Brisanje") = MsgBoxResult.No Then Exit Sub
         myTable1.Rows(0).Delete()
         myAdapter.Update(myTable1)
         NajvecaSifra()

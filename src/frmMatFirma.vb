@@ -58,7 +58,7 @@ Public Class frmMatFirma
                         T1.Enabled = True
                         T1.Focus()
                     Else
-                        MsgBox("Firma ne postoji!", 64, "Brisanje")
+                        MsgBox("Firma ne postoji!", MsgBoxStyle.Information, "Brisanje")
                     End If
                 End If
             Case Keys.F12
@@ -101,7 +101,7 @@ Public Class frmMatFirma
     End Sub
 
     Private Sub BrisiZapis()
-        If MsgBox("Da li ste sigurni ?", 308, "Brisanje") = 7 Then Exit Sub
+        If MsgBox("Da li ste sigurni ?", 308, "Brisanje") = MsgBoxResult.No Then Exit Sub
         myTable1.Rows(0).Delete()
         myAdapter.Update(myTable1)
         NajvecaSifra()

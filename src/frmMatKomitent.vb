@@ -182,8 +182,8 @@ Public Class frmMatKomitent
         If vbooZapisPostoji = True Then
             Dim VrednostOdgovora As Short
             VrednostOdgovora = MsgBox("Da li ste sigurni ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.DefaultButton2, "Brisanje komitenta")
-            ' 7 is the No answer, which DefaultButton2 makes the default.
-            If VrednostOdgovora = 7 Then Exit Sub
+            ' DefaultButton2 makes No the default answer.
+            If VrednostOdgovora = MsgBoxResult.No Then Exit Sub
             ' Relies on row 0 being the partner loaded by PrikaziZapis.
             myTable1.Rows(0).Delete()
             myAdapter.Update(myTable1)

@@ -58,7 +58,7 @@ Public Class frmMatRac
                         T1.Enabled = True
                         T1.Focus()
                     Else
-                        MsgBox("Objekat ne postoji!", 64, "Brisanje objekta")
+                        MsgBox("Objekat ne postoji!", MsgBoxStyle.Information, "Brisanje objekta")
                     End If
                 End If
             Case Keys.F12
@@ -98,7 +98,7 @@ Public Class frmMatRac
     End Sub
 
     Private Sub BrisiZapis()
-        If MsgBox("Da li ste sigurni ?", 308, "Brisanje objekta") = 7 Then Exit Sub
+        If MsgBox("Da li ste sigurni ?", 308, "Brisanje objekta") = MsgBoxResult.No Then Exit Sub
         myTable1.Rows(0).Delete()
         myAdapter.Update(myTable1)
         NajvecaSifra()

@@ -68,7 +68,7 @@ Public Class frmMatVd
                 vintIndexTB = StojiNaTB
                 Call TRAZI(e)
             Case Keys.F10
-                MsgBox("Taster F10 za sada nema funkciju !", 64, "Obavestenje")
+                MsgBox("Taster F10 za sada nema funkciju !", MsgBoxStyle.Information, "Obavestenje")
             Case Keys.F11
                 Select Case ImePolja
                     Case "T2", "T3", "T4"
@@ -81,7 +81,7 @@ Public Class frmMatVd
                             T1.Enabled = True
                             T1.Focus()
                         Else
-                            MsgBox("VD ne postoji!", 64, "Brisanje vd-a")
+                            MsgBox("VD ne postoji!", MsgBoxStyle.Information, "Brisanje vd-a")
                         End If
                 End Select
             Case Keys.F12
@@ -145,10 +145,9 @@ Public Class frmMatVd
     Private Sub BrisiZapis()
         If vbooZapisPostoji = True Then
             Dim i As Short
-            ' 308 is Yes/No buttons with an exclamation icon and No as the default; 7 is the No
-            ' answer.
+            ' 308 is Yes/No buttons with an exclamation icon and No as the default.
             i = MsgBox("Da li ste sigurni ?", 308, "Brisanje vd-a")
-            If i = 7 Then Exit Sub
+            If i = MsgBoxResult.No Then Exit Sub
             ' Assumes myTable1 still holds the record loaded by PrikaziZapis as its first row.
             myTable1.Rows(0).Delete()
             myAdapter.Update(myTable1)

@@ -61,7 +61,7 @@ Public Class frmMatVozaca
                         T2.Enabled = True
                         T2.Focus()
                     Else
-                        MsgBox("Vozac ne postoji!", 64, "Brisanje vozaca")
+                        MsgBox("Vozac ne postoji!", MsgBoxStyle.Information, "Brisanje vozaca")
                     End If
                 End If
             Case Keys.F12
@@ -100,7 +100,7 @@ Public Class frmMatVozaca
     End Sub
 
     Private Sub BrisiZapis()
-        If MsgBox("Da li ste sigurni ?", 308, "Brisanje vozaca") = 7 Then Exit Sub
+        If MsgBox("Da li ste sigurni ?", 308, "Brisanje vozaca") = MsgBoxResult.No Then Exit Sub
         myTable1.Rows(0).Delete()
         myAdapter.Update(myTable1)
         NajvecaSifra()

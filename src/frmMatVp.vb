@@ -58,7 +58,7 @@ Public Class frmMatVp
                         T1.Enabled = True
                         T1.Focus()
                     Else
-                        MsgBox("Vrsta promene ne postoji!", 64, "Brisanje")
+                        MsgBox("Vrsta promene ne postoji!", MsgBoxStyle.Information, "Brisanje")
                     End If
                 End If
             Case Keys.F12
@@ -93,7 +93,7 @@ Public Class frmMatVp
     End Sub
 
     Private Sub BrisiZapis()
-        If MsgBox("Da li ste sigurni ?", 308, "Brisanje") = 7 Then Exit Sub
+        If MsgBox("Da li ste sigurni ?", 308, "Brisanje") = MsgBoxResult.No Then Exit Sub
         myTable1.Rows(0).Delete()
         myAdapter.Update(myTable1)
         NajvecaSifra()

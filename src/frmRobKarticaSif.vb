@@ -131,13 +131,13 @@ Public Class frmRobKarticaSif
                         Call NazadS(StojiNaTB)
                 End Select
 
-            Case 112 'F1
+            Case Keys.F1
                 Select Case ImePolja
                     Case "T1" To PosTex
 
                 End Select
 
-            Case 113 'F2
+            Case Keys.F2
                 Select Case ImePolja
                     Case "T8"
                         ' Cleared before the dialog so that a cancelled lookup leaves the field
