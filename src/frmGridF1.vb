@@ -22,7 +22,7 @@ Public Class frmGridF1
         ' Ulaz minus IzlaZ, e.g. 100 in and 35 out gives 65.
         strSQLGrid = "SELECT GODINA, BROJNABAVKE, REGALNOMESTO, (Ulaz - IzlaZ) as Stanje, CenaVeliko as Cena FROM MagCene WHERE Firma = " & vlngSIFRA_FIRME & " AND Magacin = " & vlngSIFRA_RAC & " AND Konto = '" & Replace(Konto, "'", "''") & "' AND SifArtikla= '" & Replace(strSifra_cit, "'", "''") & "'"
         CitajTabelu(myTable1, strSQLGrid, " ")
-        BrojRedova = Mobule1.BrojRedovaW
+        BrojRedova = Zajednicko.BrojRedovaW
 
         DataGridView1.DataSource = myTable1
         ' Column indexes follow the SELECT order: year, batch, shelf, stock, price.

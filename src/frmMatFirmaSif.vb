@@ -1,4 +1,4 @@
-Imports Magacinsko.Mobule1
+Imports Magacinsko.Zajednicko
 
 
 Public Class frmMatFirmaSif

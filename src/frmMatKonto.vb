@@ -2,7 +2,7 @@ Imports System
 Imports Microsoft.VisualBasic
 Imports System.Data
 Imports System.Data.SqlClient
-Imports Magacinsko.Mobule1
+Imports Magacinsko.Zajednicko
 
 Public Class frmMatKonto
     Private PosTex As String = "T17"

@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 Imports CrystalDecisions.CrystalReports.Engine
 
 
-Module Mobule1
+Module Zajednicko
 
 
     Public TipkeUnos As String = "ENTER=Napred ESC=Nazad F2=Nalazenje F6=mod 'Ispravka i Brisanje' F8=Nov "
