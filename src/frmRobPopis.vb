@@ -136,6 +136,8 @@ Public Class frmRobPopis
                         IznosP1 = 0 : IznosP2 = 0 : IznosP3 = 0 : IznosP4 = 0
                         ' Tax amounts are split only for MP; every other kind saves the four
                         ' amounts as the zeros set just above.
+                        ' Value is counted quantity times price, rounded to two decimals away from
+                        ' zero, so 0.5 × 0.25 = 0.125 becomes 0.13.
                         VpVrednost = Math.Round(Val(T12.Text) * Val(T13.Text), 2, MidpointRounding.AwayFromZero)
                         If vRacInd1 = "MP" Then Provera()
                         UPISI()
@@ -310,9 +312,6 @@ Public Class frmRobPopis
     End Sub
 
     Private Sub Provera()
-        ' Value is counted quantity times price, rounded to two decimals away from zero, so 0.5 ×
-        ' 0.25 = 0.125 becomes 0.13.
-        VpVrednost = Math.Round(Val(T12.Text) * Val(T13.Text), 2, MidpointRounding.AwayFromZero)
         If vstrPDV_FIRME = "NE" Then
             IznosP1 = 0 : IznosP2 = 0 : IznosP3 = 0 : IznosP4 = 0
         Else
