@@ -176,6 +176,7 @@ Public Class frmMagKartica
         End If
     End Sub
     Private Sub Stampa(ByVal report1 As ReportDocument)
+        If reportG IsNot Nothing AndAlso reportG IsNot report1 Then reportG.Dispose()
         reportG = report1
 
         Dim params As New ParameterValues
@@ -197,11 +198,7 @@ Public Class frmMagKartica
         ' The first connection gets putD as both server and database, without integrated security.
         report1.DataSourceConnections.Item(0).SetConnection(putD, putD, False)
         CrystalReportViewer1.DisplayGroupTree = False
-        Dim prethodni As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
         CrystalReportViewer1.ReportSource = report1
-        If prethodni IsNot Nothing AndAlso prethodni IsNot report1 Then
-            prethodni.Dispose()
-        End If
         If TipKL = 2 Then CrystalReportViewer1.Zoom(95) '--Zoom pri prikazu--
 
         Me.CrystalReportViewer1.Show()

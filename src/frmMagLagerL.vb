@@ -99,13 +99,12 @@ Public Class frmMagLagerL
     ''' </summary>
     Private Sub Stampa(ByVal report1 As CrystalDecisions.CrystalReports.Engine.ReportDocument)
         ' reportG keeps the last shown report so FormClosed can dispose it.
-        Dim prethodni As CrystalDecisions.CrystalReports.Engine.ReportDocument = reportG
+        If reportG IsNot Nothing AndAlso reportG IsNot report1 Then reportG.Dispose()
         reportG = report1
         report1.RecordSelectionFormula = strUslov
         report1.DataSourceConnections.Item(0).SetConnection(putD, putD, False)
         CrystalReportViewer1.DisplayGroupTree = False
         CrystalReportViewer1.ReportSource = report1
-        If prethodni IsNot Nothing AndAlso prethodni IsNot report1 Then prethodni.Dispose()
         CrystalReportViewer1.Zoom(125)
         CrystalReportViewer1.Show()
     End Sub

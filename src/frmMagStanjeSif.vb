@@ -1,9 +1,8 @@
 Public Class frmMagStanjeSif
     Private Sub cmdPrikazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrikazi.Click
         ' reportG keeps this report so FormClosed can dispose it.
-        Dim oldRpt = TryCast(CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
-        If oldRpt IsNot Nothing Then oldRpt.Dispose()
         Dim rptDoc As New rptMagStanje
+        If reportG IsNot Nothing Then reportG.Dispose()
         reportG = rptDoc
         ' Both arguments are putD, and False turns off integrated security.
         rptDoc.DataSourceConnections.Item(0).SetConnection(putD, putD, False)
